@@ -1,0 +1,63 @@
+Partial Class frmQueryDef
+	Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+	Public WithEvents _lblHeading_7 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_6 As System.Windows.Forms.Label
+	Public WithEvents lblIdTo As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_4 As System.Windows.Forms.Label
+	Public WithEvents lblIdFrom As System.Windows.Forms.Label
+	Public WithEvents lblPopFieldsTitle As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_10 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_22 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_21 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_11 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_0 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_1 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_2 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_19 As System.Windows.Forms.Label
+	Public WithEvents txtTitleContains As System.Windows.Forms.TextBox
+	Public WithEvents chkTitleFilter As System.Windows.Forms.CheckBox
+	Public WithEvents chkTitleShow As System.Windows.Forms.CheckBox
+	Public WithEvents chkIdFilter As System.Windows.Forms.CheckBox
+	Public WithEvents chkPicDateFilter As System.Windows.Forms.CheckBox
+	Public WithEvents chkPlaceFilter As System.Windows.Forms.CheckBox
+	Public WithEvents chkPlaceShow As System.Windows.Forms.CheckBox
+	Public WithEvents cmdSelPicDateTo As System.Windows.Forms.Button
+	Public WithEvents cmdSelPicDateFrom As System.Windows.Forms.Button
+	Public WithEvents chkPicDateShow As System.Windows.Forms.CheckBox
+	Public WithEvents txtIdTo As System.Windows.Forms.TextBox
+	Public WithEvents txtIdFrom As System.Windows.Forms.TextBox
+	Public WithEvents chkIdShow As System.Windows.Forms.CheckBox
+	Public WithEvents _tabPicListQuery_TabPage0 As System.Windows.Forms.TabPage
+	Public WithEvents _lblHeading_50 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_51 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_48 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_49 As System.Windows.Forms.Label
+	Public WithEvents lblRectangle As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_41 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_13 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_14 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_12 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_32 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_33 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_34 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_35 As System.Windows.Forms.Label
+	Public WithEvents lblModifDate As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_15 As System.Windows.Forms.Label
+	Public WithEvents lblModifDateFrom As System.Windows.Forms.Label
+	Public WithEvents lblModifDateTo As System.Windows.Forms.Label
+	Public WithEvents lblOtherFieldsTitle As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_40 As System.Windows.Forms.Label
+	Public WithEvents lblNamesLeft As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_42 As System.Windows.Forms.Label
+	Public WithEvents _lblHeading_43 As System.Windows.Forms.Label
+	Public WithEvents chkRectangleShow As System.Windows.Forms.CheckBox
+	Public WithEvents chkRectangleFilter As System.Windows.Forms.CheckBox
+	Public WithEvents chkModifDateShow As System.Windows.Forms.CheckBox
+	Public WithEvents chkModifDateFilter As System.Windows.Forms.CheckBox
+	Public WithEvents chkNamesLeftFilter As System.Windows.Forms.CheckBox
+	Public WithEvents chkNamesLeftShow As System.Windows.Forms.CheckBox
+	Public WithEvents chkNamesLeft As System.Windows.Forms.CheckBox
+	Public WithEvents chkRectangle As System.Windows.Forms.CheckBox
+#End Region 
+End Class
