@@ -134,3 +134,13 @@ Public Enum stateClick
     Normal
     Clicked
 End Enum
+''' <summary>
+''' The file types that modGlobs.FileType gives; the values are those of Enums.FileTypes.
+''' </summary>
+Public Enum enumFileTypes
+    Image = 1
+    Sound = 2
+    Movie = 3
+    PDFone = 4
+    Other = 100
+End Enum

@@ -7,6 +7,12 @@ Imports AxQTOControlLib
 Partial Public Class ctrFileRecord
     Inherits System.Windows.Forms.UserControl
 
+    Public Sub New()
+        MyBase.New()
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+    End Sub
+
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.
     'Do not modify it using the code editor.

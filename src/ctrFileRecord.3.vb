@@ -815,5 +815,8 @@ Partial Public Class ctrFileRecord
 
    End Sub
 
+   Private Sub RectangleOnOff(ByVal blnRectangle As Boolean)
+      blnRectangleOn = blnRectangle
+   End Sub
 
 End Class

@@ -6,7 +6,6 @@ Partial Public Class ctrFileRecord
 
     'Variables needed for selecting/marking area on photo
 
-    Private Const SHGFI_ICON As Integer = 256
     Private Const MAXTHUMBSIZE As Integer = 96
 
     Public Delegate Sub ApplyClickedEventHandler()

@@ -61,7 +61,7 @@ Partial Public Class frmAlbum
         End With 'dtgTOC
     End Sub
 
-    Private Sub frmAlbum_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs)
+    Private Sub frmAlbum_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Boolean True stored in a Short becomes -1. Assigning it back gives True for any nonzero
         ' value, so the round trip keeps the Cancel state.
         Dim Cancel As Short = eventArgs.Cancel
@@ -73,7 +73,7 @@ Partial Public Class frmAlbum
         eventArgs.Cancel = Cancel
     End Sub
 
-    Private Sub frmAlbum_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub frmAlbum_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
         'save the column widths, if necessary
         Call SaveColumnWidths(strQuery2Run)
     End Sub

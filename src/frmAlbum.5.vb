@@ -118,7 +118,7 @@ Partial Public Class frmAlbum
 
     End Function
 
-    Private Sub frmAlbum_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub frmAlbum_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         Dim strDirPath As String
         Dim strFileName As String
@@ -232,7 +232,7 @@ Partial Public Class frmAlbum
                         Dim frmOpenAlbum As New frmOpenAlbumDialog
                         ' Cancelling the open dialog at startup closes the main window.
                         If frmOpenAlbum.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
-                            Me.Close() 'Close this instance of FamiliaBuilder
+                            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close)) 'Close this instance of FamiliaBuilder once it has loaded
                         End If
                     End If
                 Else
@@ -244,7 +244,7 @@ Partial Public Class frmAlbum
 
                     Dim frmOpenAlbum As New frmOpenAlbumDialog
                     If frmOpenAlbum.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
-                        Me.Close() 'Close this instance of FamiliaBuilder
+                        Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close)) 'Close this instance of FamiliaBuilder once it has loaded
                     End If
                 End If
             Else
@@ -256,7 +256,7 @@ Partial Public Class frmAlbum
 
                 Dim frmOpenAlbum As New frmOpenAlbumDialog
                 If frmOpenAlbum.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
-                    Me.Close() 'Close this instance of FamiliaBuilder
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close)) 'Close this instance of FamiliaBuilder once it has loaded
                 End If
             End If
         End If

@@ -96,7 +96,7 @@ Partial Public Class frmAlbum
     ''' intNumItems2Display, strQuery2Run and dvAlbum can be reached from outside the form.
     ''' </summary>
     Dim strActualSortColumn As String
-	Dim tt4DataGrid As System.Windows.Forms.ToolTip
+	Dim tt4DataGrid As New System.Windows.Forms.ToolTip
 	Public intNumItems2Display As Integer
 	Dim blnInputEnabled As Boolean
 	Dim strPictureFName As String
@@ -104,13 +104,13 @@ Partial Public Class frmAlbum
 	Dim blnAddingPicture As Boolean
 	Dim blnRemovingPicture As Boolean
 	Dim blnEditingFileRecord As Boolean
-	Public strQuery2Run As String
+	Public strQuery2Run As String = ""
 
 	''' <summary>
 	''' Unqualified Collection here is the Visual Basic Collection, whose items are indexed from 1
 	''' rather than 0.
 	''' </summary>
-	Dim colColumnCaptions As Collection 
+	Dim colColumnCaptions As New Collection
 
 	'The album relates to each case of a Smart Upload
 	Dim dsAlbumTOC As DataSet
@@ -145,7 +145,7 @@ Partial Public Class frmAlbum
     ''' This is a COM Scripting Runtime dictionary rather than a .NET collection, so the project
     ''' needs a reference to that library.
     ''' </summary>
-    Dim dicBookm2Ind As Scripting.Dictionary
+    Dim dicBookm2Ind As New Scripting.Dictionary
     Dim blnLoadingThumbs As Boolean
 	''' <summary>
 	''' Public so that code outside the form can read or reset the thumbnail-loaded state.

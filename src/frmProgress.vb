@@ -37,6 +37,9 @@ Partial Friend Class frmProgress
 	Private Shared m_vb6FormDefInstance As frmProgress
 	Private Shared m_InitializingDefInstance As Boolean
 	Public strAction As String
+    Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        blnCancelProcess = True
+    End Sub
     Private Sub lblWhatsOn_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblWhatsOn.SizeChanged
         ' AutoSize changes the width with the text, so the item follows 5 pixels after it.
         lblItem2.Left = lblWhatsOn.Left + lblWhatsOn.Width + 5

@@ -8,7 +8,6 @@ Partial Module modGlobs
 
 
     ' constants for drawing lines
-    Public Const lyHorLine As Integer = 11
 
     ''' <summary>
     ''' Walks down from intIndiId, writing one tree line per person and spouse, and recurses into

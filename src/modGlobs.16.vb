@@ -15,7 +15,6 @@ Imports System.ComponentModel
 Partial Module modGlobs
 
 
-    Public Const lyHorLine As Integer = 11
 
     Public Function FilesIdentical(ByRef strFileName1 As String, _
                                          ByRef strFileName2 As String) As Boolean

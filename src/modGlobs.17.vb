@@ -1,6 +1,5 @@
 Option Compare Text
 
-Imports System.String
 Imports System.IO
 Imports System.Math
 Imports System.Convert

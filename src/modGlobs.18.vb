@@ -4,8 +4,6 @@ Imports System.Text.RegularExpressions
 
 Partial Module modGlobs
 #Region "Commonly Used Constants"
-    Public Const strWindowsMediaPlayerFileTypes As String = "*.cda;*.aif;*.aifc;*.aiff;*.asf;*.asx;*.wax;*.wm;*.wma;*.wmd;*.wmp;*.wmv;*.wmx;*.wpl;*.wvx;*.avi;*.wav;*.mpg;*.mpeg;*.m1v;*.mp2;*.mpa;*.mpe;*.mpv2;*.mid;*.midi;*.rmi;*.au;*.snd;*.mp3;*.m3u;*.vob;*.swf;"
-    Public Const strQTFileTypes As String = "*.sdp;*.mov;*.qt;*.mqv;*.dv;*.dif;*.aiff;*.aif;*.aifc;*.cdda;*.sd2;*.gsm;*.aac;*.adts;*.caf;*.3gp;*.3gpp;*.3g2;*.3gp2;*.amc;*.mp4;*.pntg;*.pnt;*.mac;*.pict;*.pic;*.pct;*.qtif;*.qti"
 #End Region
 
 #Region "Change Events and Switches"

@@ -5,7 +5,6 @@ Imports System.Data.OleDb
 Partial Module modGlobs
 
 
-    Public Const lyHorLine As Integer = 11, lyCross As Integer = 12, lyTeeLeft As Integer = 13, lyTeeRight As Integer = 14, lyTeeUp As Integer = 15, lyTeeDown As Integer = 16, lyGamma As Integer = 17, lyEll As Integer = 18, lyNun As Integer = 19
 
 
 #Region "Glob decs - for initialising the DB"

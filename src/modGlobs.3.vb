@@ -17,8 +17,6 @@ Partial Module modGlobs
 #End Region
 
 #Region "Constants"
-    Public Const lyHorLine As Integer = 11
-    Public Const initCellBg As Integer = &HC0C0C0
 #End Region
 
 #Region "Variables"
@@ -49,10 +47,8 @@ Partial Module modGlobs
             Dim strSQL As String
 
             Dim cmdInsert As OleDbCommand
-            ' CodeBase is a file URI; after GetDirectoryName the first six characters are the
-            ' "file:\" prefix, so removing them leaves a plain folder path.
             Dim objAppFolder As Object = Path.GetDirectoryName( _
-                    Assembly.GetExecutingAssembly().GetName().CodeBase).Remove(0, 6)
+                    Assembly.GetExecutingAssembly().Location)
 
             'All data will be defaulted, so, create empty record at first
             strSQL = "INSERT INTO WebSiteInfo " & _

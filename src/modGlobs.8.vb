@@ -11,7 +11,6 @@ Imports System.Data
 
 Partial Module modGlobs
 
-    Public Const lyHorLine As Integer = 11
 
 
     Public Sub MakeSpouseOutlineLine(ByRef strLine As String, _

@@ -22,12 +22,12 @@ Partial Module modGlobs
   Public Const strAcrobatFileType As String = "*.pdf"
 #End Region
 #Region "Globals"
-  Public strGraphicsDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase).Remove(0, 6) & "\..\graphics"
-  Public strHtmlDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase).Remove(0, 6) & "\..\html"
-  Public strBgStylesDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase).Remove(0, 6) & "\..\BgStyles"
-  Public strBgDemoDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase).Remove(0, 6) & "\..\BgDemo"
-  Public strHelpDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase).Remove(0, 6) & "\..\help"
-  Public strTonguesDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase).Remove(0, 6) & "\..\tongues"
+  Public strGraphicsDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) & "\..\graphics"
+  Public strHtmlDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) & "\..\html"
+  Public strBgStylesDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) & "\..\BgStyles"
+  Public strBgDemoDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) & "\..\BgDemo"
+  Public strHelpDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) & "\..\help"
+  Public strTonguesDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) & "\..\tongues"
   Public NamePartNames() As String = {"Title", "GivenName", "SurnPrefix", "Surname", "Suffix", "Alias"}
 
   Public dtLanguage2Code As DataTable
