@@ -163,7 +163,7 @@ Partial Module modGlobs
 
                 ' The emblem is read from the graphics folder beside the application folder; if
                 ' the file is missing the exception skips the whole insert.
-                Dim strImagePath As String = objAppFolder & "\..\graphics\tree.gif"
+                Dim strImagePath As String = Path.Combine(objAppFolder, "..", "graphics", "tree.gif")
                 Dim Bitmap1 As System.Drawing.Image = System.Drawing.Image.FromFile(strImagePath)
                 Dim mStream As New System.IO.MemoryStream()
                 ' Re-encodes the picture as GIF bytes to match the ".gif" emblem file type stored

@@ -1,0 +1,63 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Answers the modal dialogs that the program's code opens in a test: a message box with the next
+''' queued answer (else its first button), a file dialog with the next queued file name, and any
+''' other form with the test's own handler. The text of each message box is kept.
+''' </summary>
+Public Class DialogAnswerer
+    Implements IDisposable
+
+    Private WithEvents tmrWatch As New Timer With {.Interval = 50}
+    Public ReadOnly Messages As New List(Of String)
+    Public ReadOnly Answers As New Queue(Of String)
+    Public OnForm As Func(Of Form, Boolean)
+    Private ReadOnly lstHandled As New List(Of Form)
+
+    Public Sub New(ParamArray strAnswers As String())
+        For Each strAnswer As String In strAnswers
+            Answers.Enqueue(strAnswer)
+        Next
+        tmrWatch.Start()
+    End Sub
+
+    Private Sub tmrWatch_Tick(sender As Object, e As EventArgs) Handles tmrWatch.Tick
+        For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If Not frm.Visible OrElse lstHandled.Contains(frm) Then Continue For
+            Dim typForm As Type = frm.GetType()
+            If typForm.Name = "MessageBoxForm" Then
+                lstHandled.Add(frm)
+                Messages.Add(CStr(typForm.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
+                Dim strButton As String = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
+                AllControls(frm).OfType(Of Button)().First(Function(b) strButton Is Nothing OrElse b.Text.Replace("&", "") = strButton).PerformClick()
+            ElseIf typForm.Name = "DialogForm" Then
+                lstHandled.Add(frm)
+                Dim strFile As String = Answers.Dequeue()
+                Dim lstControls As List(Of Control) = AllControls(frm)
+                If strFile Is Nothing Then
+                    lstControls.OfType(Of Button)().First(Function(b) b.Text = "Cancel").PerformClick()
+                Else
+                    lstControls.OfType(Of ComboBox)().First(Function(c) c.Name = "" AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = strFile
+                    lstControls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save").PerformClick()
+                End If
+            ElseIf OnForm IsNot Nothing AndAlso frm.Modal Then
+                If OnForm(frm) Then lstHandled.Add(frm)
+            End If
+        Next
+    End Sub
+
+    Private Shared Function AllControls(ctl As Control) As List(Of Control)
+        Dim lst As New List(Of Control)
+        For Each c As Control In ctl.Controls
+            lst.Add(c)
+            lst.AddRange(AllControls(c))
+        Next
+        Return lst
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        tmrWatch.Dispose()
+    End Sub
+End Class
