@@ -100,8 +100,9 @@ Namespace Global.System.Data.OleDb
             End Using
         End Function
 
+        ''' <summary>A name in Jet's brackets, which the engine takes too.</summary>
         Public Function Quote(ByVal strName As String) As String
-            Return """" & strName.Replace("""", """""") & """"
+            Return "[" & strName & "]"
         End Function
 
         ''' <summary>The type Jet gives a column of this declared type; Nothing for an expression.</summary>
@@ -287,8 +288,8 @@ Namespace Global.System.Data.OleDb
                 Dim n As Integer = NextToken(lstTokens, i)
                 If IsWord(lstTokens(i), "IsNull") AndAlso n >= 0 AndAlso lstTokens(n) = "(" Then
                     lstTokens(i) = ""
-                    lstTokens(n) = "(("
                     lstTokens(MatchingClose(lstTokens, n)) = ") IS NULL)"
+                    lstTokens(n) = "(("
                 End If
             Next
 

@@ -15,6 +15,7 @@ Public Class DialogAnswerer
     Public ReadOnly Answers As New Queue(Of String)
     Public OnForm As Func(Of Form, Boolean)
     Private ReadOnly lstHandled As New List(Of Form)
+    Private ReadOnly lstActive As New List(Of Form)
 
     Public Sub New(ParamArray strAnswers As String())
         For Each strAnswer As String In strAnswers
@@ -23,27 +24,41 @@ Public Class DialogAnswerer
         tmrWatch.Start()
     End Sub
 
+    ' The answers run after the tick, from the message loop: a timer does not tick again while
+    ' its handler waits in a modal dialog.
     Private Sub tmrWatch_Tick(sender As Object, e As EventArgs) Handles tmrWatch.Tick
         For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Not frm.Visible OrElse lstHandled.Contains(frm) Then Continue For
+            If Not frm.Visible OrElse lstHandled.Contains(frm) OrElse lstActive.Contains(frm) Then Continue For
             Dim typForm As Type = frm.GetType()
+            Dim frmAnswered As Form = frm
             If typForm.Name = "MessageBoxForm" Then
                 lstHandled.Add(frm)
                 Messages.Add(CStr(typForm.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
                 Dim strButton As String = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
-                AllControls(frm).OfType(Of Button)().First(Function(b) strButton Is Nothing OrElse b.Text.Replace("&", "") = strButton).PerformClick()
+                Dim btn As Button = AllControls(frm).OfType(Of Button)().First(Function(b) strButton Is Nothing OrElse b.Text.Replace("&", "") = strButton)
+                frm.BeginInvoke(New MethodInvoker(AddressOf btn.PerformClick))
             ElseIf typForm.Name = "DialogForm" Then
-                lstHandled.Add(frm)
+                ' A file dialog that refuses the name stays open and takes the next answer.
                 Dim strFile As String = Answers.Dequeue()
                 Dim lstControls As List(Of Control) = AllControls(frm)
+                Dim btn As Button
                 If strFile Is Nothing Then
-                    lstControls.OfType(Of Button)().First(Function(b) b.Text = "Cancel").PerformClick()
+                    btn = lstControls.OfType(Of Button)().First(Function(b) b.Text = "Cancel")
                 Else
                     lstControls.OfType(Of ComboBox)().First(Function(c) c.Name = "" AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = strFile
-                    lstControls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save").PerformClick()
+                    btn = lstControls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save")
                 End If
+                lstActive.Add(frm)
+                frm.BeginInvoke(New MethodInvoker(Sub()
+                                                      btn.PerformClick()
+                                                      lstActive.Remove(frmAnswered)
+                                                  End Sub))
             ElseIf OnForm IsNot Nothing AndAlso frm.Modal Then
-                If OnForm(frm) Then lstHandled.Add(frm)
+                lstActive.Add(frm)
+                frm.BeginInvoke(New MethodInvoker(Sub()
+                                                      If OnForm(frmAnswered) Then lstHandled.Add(frmAnswered)
+                                                      lstActive.Remove(frmAnswered)
+                                                  End Sub))
             End If
         Next
     End Sub

@@ -24,4 +24,20 @@ Public Module TestFamily
         Return strFile
     End Function
 
+    ''' <summary>Runs SQL on the open family file through the program's OleDb types (the name
+    ''' is System.Data's too, so they are reached late-bound).</summary>
+    Public Function Sql(strSQL As String, ParamArray objValues As Object()) As Object
+        Dim cmd As Object = Activator.CreateInstance(GetType(FamiliaBuilder.modGlobs).Assembly.GetType("System.Data.OleDb.OleDbCommand"), strSQL, FamiliaBuilder.modGlobs.cnnFamily)
+        For Each objValue As Object In objValues
+            cmd.Parameters.Add("?", objValue)
+        Next
+        Return cmd.ExecuteScalar()
+    End Function
+
+    ''' <summary>Clicks the main window's toolbar button with this tag.</summary>
+    Public Sub ClickToolbar(frm As FamiliaBuilder.frmAlbum, strTag As String)
+        Dim btn As ToolBarButton = frm.tlbActions.Buttons.Cast(Of ToolBarButton)().First(Function(b) CStr(b.Tag) = strTag)
+        Call GetType(System.Windows.Forms.ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.tlbActions, {New ToolBarButtonClickEventArgs(btn)})
+    End Sub
+
 End Module
