@@ -6,7 +6,7 @@ Public Class UploadTests
 
     <Fact>
     Public Sub SmartUploadSendsTheSiteThenWhatChangedAndReportsErrors()
-        FamiliaBuilder.modGlobs.strFamFilePathName = NewFamilyFile("upload")
+        NewFamilyFile("upload")
         Dim strDir As String = IO.Path.GetDirectoryName(FamiliaBuilder.modGlobs.strFamFilePathName)
         FamiliaBuilder.modGlobs.InitWebSiteInfo("Site")
         Dim strSite As String = IO.Path.Combine(strDir, "fampages", "Site")
