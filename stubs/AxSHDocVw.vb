@@ -78,8 +78,9 @@ Namespace Global.AxSHDocVw
             m_Current = intIndex
             Dim strUrl As String = LocationURL
             Dim strText As String = ""
-            Dim strPath As String = strUrl
-            If strPath.StartsWith("file:", StringComparison.OrdinalIgnoreCase) Then strPath = New Uri(strPath).LocalPath
+            ' A local file is named by a path or a file: address, with Windows' separators too.
+            Dim strPath As String = Uri.UnescapeDataString(Regex.Replace(strUrl, "^file:/*", If(IO.Path.DirectorySeparatorChar = "/"c, "/", ""), RegexOptions.IgnoreCase))
+            If IO.Path.DirectorySeparatorChar = "/"c Then strPath = strPath.Replace("\"c, "/"c)
             If Not strPath.Contains("://") AndAlso System.IO.File.Exists(strPath) Then
                 strText = System.IO.File.ReadAllText(strPath)
                 strText = Regex.Replace(strText, "<(script|style)[^>]*>.*?</\1>", "", RegexOptions.IgnoreCase Or RegexOptions.Singleline)

@@ -13,6 +13,8 @@ Public Class DialogAnswerer
     Private WithEvents tmrWatch As New Timer With {.Interval = 50}
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Answers As New Queue(Of String)
+    ''' <summary>The type names of the forms seen shown.</summary>
+    Public ReadOnly Seen As New HashSet(Of String)
     Public OnForm As Func(Of Form, Boolean)
     Private ReadOnly lstHandled As New List(Of Form)
     Private ReadOnly lstActive As New List(Of Form)
@@ -30,6 +32,7 @@ Public Class DialogAnswerer
         For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not frm.Visible OrElse lstHandled.Contains(frm) OrElse lstActive.Contains(frm) Then Continue For
             Dim typForm As Type = frm.GetType()
+            Seen.Add(typForm.Name)
             Dim frmAnswered As Form = frm
             If typForm.Name = "MessageBoxForm" Then
                 lstHandled.Add(frm)
