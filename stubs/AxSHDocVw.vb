@@ -47,10 +47,15 @@ Namespace Global.AxSHDocVw
 
         Private ReadOnly m_History As New List(Of String)
         Private m_Current As Integer = -1
-        Private ReadOnly m_Page As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .Dock = DockStyle.Fill}
+        Private ReadOnly m_Page As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both}
 
         Public Sub New()
             Controls.Add(m_Page)
+        End Sub
+
+        Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
+            MyBase.OnSizeChanged(e)
+            m_Page.Bounds = ClientRectangle
         End Sub
 
         Public ReadOnly Property LocationURL As String
