@@ -54,9 +54,10 @@ Public Class clsGedcomReader
 
         intLineNo = intLineNo + 1
 
-        ' Counts characters plus two per line end, not bytes, so PercentRead is an estimate.
+        ' Counts characters plus one per line end, not bytes, so PercentRead is an estimate that
+        ' stays within 100 whether the lines end in CR LF or LF alone.
         intFilePosition = intFilePosition + _
-                        (strLine.Length + vbCrLf.Length)
+                        (strLine.Length + vbLf.Length)
 
         strLine = LTrim(strLine)
 

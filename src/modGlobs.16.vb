@@ -526,7 +526,7 @@ Partial Module modGlobs
                 If objGedcomReader.Level = lvCurrLevel + 1 Then
                     Select Case objGedcomReader.Tag
                         Case "NOTE"
-                            strNoteRef = NoteField(objGedcomReader, "Source", -1)
+                            strNoteRef = NoteField(objGedcomReader, "", -1)
                         Case Else
                             objGedcomReader.ReadLine()
                     End Select

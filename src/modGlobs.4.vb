@@ -116,6 +116,7 @@ Partial Module modGlobs
             ' opened still leaves those tables empty.
             ThisGedReader = New clsGedcomReader(strGedFile)
             frmProgressInst = New frmProgress
+            blnCancelProcess = False
             frmProgressInst.Text = "Import Progress"
             frmProgressInst.lblWhatsOn.Text = "Importing GEDCOM file"
             frmProgressInst.lblRow2Prefix.Visible = False
@@ -1367,11 +1368,13 @@ Partial Module modGlobs
                 frmProgressInst.prbProgress.Value = ThisGedReader.PercentRead
                 frmProgressInst.lblPercent.Text = ThisGedReader.PercentRead & "%"
                 ' Keeps the progress form painting and responsive during the read, once per pass
-                ' of the loop.
+                ' of the loop. A Cancel click there ends the read between records, and the import
+                ' returns False.
                 System.Windows.Forms.Application.DoEvents()
+                If blnCancelProcess Then Exit While
             End While
         Catch eGED As EndOfStreamException
-            ' The loop above has no exit of its own. The reader signalling end of file is the
+            ' The loop above ends of its own only on Cancel. The reader signalling end of file is the
             ' normal way out and counts as a successful import. A record still being collected at
             ' that moment is lost, because each record is written only when the next level-0 line
             ' is reached. The file therefore has to close with a level-0 line such as TRLR.
