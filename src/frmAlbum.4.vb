@@ -328,9 +328,11 @@ RepeatMsg:
             MessageBox.Show("Your GEDCOM file was successfully imported. It contained " & intIndiCount & " individuals, " & _
                 intFamCount & " families, " & intNotesCount & " notes and " & intSourceCount & " sources.", _
                 "GEDCOM Imported!", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            ' Reloading the list and toolbar makes the form show the newly imported data.
+            ' Reloading the list and toolbar makes the form show the newly imported data; the
+            ' name index is generated again from the new people.
             TOCLoad()
             SetToolbar()
+            BuildNameIndex()
         End If
         Cursor = System.Windows.Forms.Cursors.Default
     End Sub
