@@ -42,4 +42,21 @@ Public Module TestFamily
         Call GetType(System.Windows.Forms.ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.tlbActions, {New ToolBarButtonClickEventArgs(btn)})
     End Sub
 
+    ''' <summary>
+    ''' The main window as the program shows it at its start, here on a family file made the last
+    ''' one used (and given back after); the start-up's try of the test runner's own arguments as a
+    ''' file name is answered.
+    ''' </summary>
+    Public Function ShowAlbum(strFile As String) As FamiliaBuilder.frmAlbum
+        Dim strLast As String = GetSetting("FamiliaBuilder", "OpenCreateFamFile", "LastFamilyFile", "")
+        SaveSetting("FamiliaBuilder", "OpenCreateFamFile", "LastFamilyFile", strFile)
+        FamiliaBuilder.modGlobs.strFamFilePathName = ""
+        Dim frm As New FamiliaBuilder.frmAlbum
+        Using ans As New DialogAnswerer()
+            frm.Show()
+        End Using
+        SaveSetting("FamiliaBuilder", "OpenCreateFamFile", "LastFamilyFile", strLast)
+        Return frm
+    End Function
+
 End Module
