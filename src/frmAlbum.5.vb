@@ -80,6 +80,9 @@ Partial Public Class frmAlbum
         cbAlbum = New OleDb.OleDbCommandBuilder(daAlbumTOC)
         dtAlbum = dsAlbumTOC.Tables("album")
         dvAlbum = dtAlbum.DefaultView
+        ' The grid is read-only, so the view offers no new row: on an empty list Mono's DataGrid
+        ' would start an edit of that row and fail to end it when the focus leaves the grid.
+        dvAlbum.AllowNew = False
         ' strActualSortColumn must name the column the view is currently sorted on.
         dvAlbum.Sort = "PicId ASC, PicId"
         strActualSortColumn = "PicId"
