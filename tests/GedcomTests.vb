@@ -39,6 +39,13 @@ Public Class GedcomTests
         End Using
     End Function
 
+    ''' <summary>A toolbar button, clicked while the picture list has the focus as after the start.</summary>
+    Private Shared Sub ClickToolbar(frm As frmAlbum, btn As ToolBarButton)
+        frm.ActiveControl = frm.dtgTOC
+        frm.ActiveControl = frm.tlbActions
+        GetType(System.Windows.Forms.ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.tlbActions, {New ToolBarButtonClickEventArgs(btn)})
+    End Sub
+
     ''' <summary>The first column of each row, joined with "|", through the program's own engine.</summary>
     Private Shared Function Rows(strSQL As String) As String
         Dim typCommand As Type = GetType(frmAlbum).Assembly.GetType("System.Data.OleDb.OleDbCommand")
@@ -55,9 +62,9 @@ Public Class GedcomTests
 #Region "Jobs"
     <Fact>
     Public Sub ImportFillsTheTablesAndShowsTheCounts()
-        Using frm As frmAlbum = NewAlbum("import")
-            Dim lstMessages As List(Of String) = Import(frm, GedFile("smiths.ged", strSmiths))
-            Assert.Contains("3 individuals, 1 families, 3 notes and 1 sources", lstMessages.Single())
+        Using frm As frmAlbum = NewAlbum("import"), ans As New DialogAnswerer(GedFile("smiths.ged", strSmiths))
+            ClickToolbar(frm, frm.tbbImportGedcom)
+            Assert.Contains("3 individuals, 1 families, 3 notes and 1 sources", ans.Messages.Single())
             Assert.Equal("Smith John -1|Jones Mary -1|Smith Paul 1", Rows("SELECT Surname & ' ' & Trim(GivenName) & ' ' & FAMC FROM Indi ORDER BY Id"))
             Assert.Equal("1 2", Rows("SELECT HusbandId & ' ' & WifeId FROM Fam"))
             Assert.Equal("1 3 1", Rows("SELECT FamId & ' ' & ChildId & ' ' & ChildNo FROM Fam2Child"))
@@ -156,7 +163,7 @@ Public Class GedcomTests
                                  End If
                                  Return True
                              End Function
-                frm.mnuIndex_Click(Nothing, EventArgs.Empty)
+                ClickToolbar(frm, frm.tbbIndex)
             End Using
             Assert.Equal({"Smith,  Paul", "Smith,  John", "Smith,  Paul", "Smith,  John", "  ", "paul@cats.example paul@home.example www.cats.example/paul"}, lstSeen)
             Assert.Equal("3 paul@cats.example paul@farm.example www.cats.example/paul", Rows("SELECT Id & ' ' & Email1 & ' ' & Email2 & ' ' & WebPage FROM WebAddr"))
