@@ -48,7 +48,8 @@ Partial Friend Class frmWebBrowser
 
     Private Sub cmdClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdClose.Click
         ' Hiding rather than closing keeps the default instance undisposed, along with its
-        ' navigation history.
+        ' navigation history. A window shown with ShowDialog ends its dialog through DialogResult.
+        If Me.Modal Then Me.DialogResult = DialogResult.Cancel
         Me.Hide()
     End Sub
 
