@@ -88,9 +88,8 @@ Partial Friend Class frmSiteWizard
 		daTreeHeads.DeleteCommand = DeleteCmd
 		Try
 			' Passing only the deleted rows means the update runs just DeleteCommand, so no other
-			' pending change in the table is written here. The table is then reread.
+			' pending change in the table is written here; those stay for Save.
 			daTreeHeads.Update(dtTreeHeads.Select(Nothing, Nothing, DataViewRowState.Deleted))
-			ReadTreeHeadsTable()
 		Catch UpdateEx As System.Exception
 			MessageBox.Show("Delete Failed: " & UpdateEx.Message)
 		End Try
@@ -222,7 +221,7 @@ Partial Friend Class frmSiteWizard
 		End If
 	End Sub
 	
-	Private Sub dtgTreeHeads_DblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub dtgTreeHeads_DblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles dtgTreeHeads.DoubleClick
 		' A double-click works the same as clicking Edit.
 		cmdEdit.PerformClick()
 	End Sub

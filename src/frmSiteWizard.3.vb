@@ -60,7 +60,7 @@ Partial Friend Class frmSiteWizard
             cboTongues.DataSource = dtLanguage2Code
             cboTongues.DisplayMember = "LangName"
             cboTongues.ValueMember = "Code"
-            cboTongues.DataBindings.Add("SelectedValue", dvWebSiteInfo.Table, "Tongue")
+            cboTongues.DataBindings.Add("SelectedValue", dvWebSiteInfo, "Tongue")
 
             'Load all the language-specific text
             LoadLanguage(Trim(drvWebSiteInfo("Tongue")))
@@ -273,7 +273,7 @@ Partial Friend Class frmSiteWizard
             For sStep = 0 To 41
                 Dim shortNo As Object
                 shortNo = Format(sStep, "00")
-                imglstIcons.Images.Add(Image.FromFile(strGraphicsDir & "\icons_tree_" & shortNo & ".gif"))
+                imglstIcons.Images.Add(Image.FromStream(IO.File.OpenRead(strGraphicsDir & "\icons_tree_" & shortNo & ".gif")))
             Next sStep
 
             imgcboIcon = New ImageCombo()
@@ -354,7 +354,9 @@ Partial Friend Class frmSiteWizard
 
             With txtTreeHeadId.DataBindings
                 If .Count = 1 Then .Remove(.Item(0))
-                .Add("Text", dvTreeHeads, "TreeHeadId")
+                ' Read-only: ApplyTreeDefinition writes the head back, and a tree without a head
+                ' ("") could not be pushed into the number column.
+                .Add("Text", dvTreeHeads, "TreeHeadId", False, DataSourceUpdateMode.Never)
             End With
             ' GenDisplayType is bound to both the combo and the text box, so either one shows the
             ' current tree type.

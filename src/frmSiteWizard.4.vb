@@ -37,7 +37,7 @@ Partial Friend Class frmSiteWizard
             ' before the checks below.
             If cmdApply.Enabled Then
                 ' He has not, so do so for him
-                tabDisplayOptions.SelectedIndex = 4
+                tabDisplayOptions.SelectedIndex = tbFamilyTrees
                 cmdApply_Click(cmdApply, New System.EventArgs())
                 ' An empty name after applying means the definition was not completed. Leaving
                 ' here skips the panel move, so the step does not change.
@@ -50,7 +50,7 @@ Partial Friend Class frmSiteWizard
             ' Use the next (simpler) test, because after data entry there is a manual row
             With dtTreeHeads
                 If .Rows.Count = 0 Then
-                    tabDisplayOptions.SelectedIndex = 4
+                    tabDisplayOptions.SelectedIndex = tbFamilyTrees
                     MsgBox("You have not yet defined any tree to build. Please press OK and Add a tree.", MsgBoxStyle.Exclamation, "No trees to build")
                     Me.Cursor = Cursors.Default
                     Exit Sub
@@ -67,7 +67,7 @@ Partial Friend Class frmSiteWizard
                         ' OrElse keeps the -1 comparison from running on DBNull. A value of -1
                         ' means no head was picked in the combo.
                         If IsDBNull(row("TreeHeadId")) OrElse row("TreeHeadId") = -1 Then
-                            tabDisplayOptions.SelectedIndex = 4
+                            tabDisplayOptions.SelectedIndex = tbFamilyTrees
                             MsgBox("You have not yet selected a tree head for at least one tree. Please press OK, and Edit or Delete that tree definion.", MsgBoxStyle.Exclamation, "No tree head")
                             Me.Cursor = Cursors.Default
                             Exit Sub
@@ -77,14 +77,15 @@ Partial Friend Class frmSiteWizard
             End With
             ' Now check the number of generations
             If nupMaxGensOnPage.Value < 2 Then
-                tabDisplayOptions.SelectedIndex = 3
-                MsgBox("The maximum number of generations on a page cannot be less than 2 (we recommend 4 or 5). Please press OK, go to General tab and select a new value.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
+                tabDisplayOptions.SelectedIndex = tbShowHide
+                MsgBox("The maximum number of generations on a page cannot be less than 2 (we recommend 4 or 5). Please press OK, go to the Show/Hide Information tab and select a new value.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
                 Me.Cursor = Cursors.Default
                 Exit Sub
             End If
             On Error GoTo 0
         ' Finish stays disabled until step 4 is reached.
         mbFinishOK = False
+        Me.AcceptButton = cmdNav(BTN_NEXT)
 
         Case 4 ' We have already done the treeheads and the treedefns
 
@@ -108,6 +109,9 @@ Partial Friend Class frmSiteWizard
             fraStep(mnCurStep).Left = VB6.TwipsToPixelsX(-10000)
         End If
         fraStep(nStep).Enabled = True
+        ' Where the form is scaled up (a wider font), the panels pushed off reach back into view;
+        ' the current one goes on top of them.
+        fraStep(nStep).BringToFront()
 
         Call SetCaption(nStep)
 
@@ -154,6 +158,42 @@ SetStepError:
         Else
             cmdNav(5).Enabled = False
         End If
+
+    End Sub
+
+    ''' <summary>
+    ''' The nav buttons: Cancel leaves without saving (asking first when Save is enabled, that is,
+    ''' when something changed), Save stores the setup, Back and Next move one step, and Finish
+    ''' stores the setup and builds its web site. Help is hidden.
+    ''' </summary>
+    Private Sub cmdNav_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNav.Click
+
+        Dim strSetupName As String
+
+        Select Case cmdNav.GetIndex(eventSender)
+            Case BTN_CANCEL
+                If cmdNav(BTN_SAVE).Enabled Then
+                    If MsgBox("Do you want to leave the wizard without saving your changes?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, FRM_TITLE) <> MsgBoxResult.Yes Then Exit Sub
+                End If
+                Me.DialogResult = DialogResult.Cancel
+                ' The values the controls hold are dropped; their events meanwhile are ignored, as
+                ' while loading.
+                blnFormLoading = True
+                dtWebSiteInfo.RejectChanges()
+            Case BTN_SAVE
+                SaveSettings()
+                ' Apply is still enabled when SaveSettings stopped at an unfinished tree definition.
+                cmdNav(BTN_SAVE).Enabled = cmdApply.Enabled
+            Case BTN_BACK
+                SetStep(mnCurStep - 1, DIR_BACK)
+            Case BTN_NEXT
+                SetStep(mnCurStep + 1, DIR_NEXT)
+            Case BTN_FINISH
+                strSetupName = Trim(drvWebSiteInfo("SetupName"))
+                SaveSettings()
+                Me.DialogResult = DialogResult.OK
+                BuildWebSite(strSetupName)
+        End Select
 
     End Sub
 
@@ -302,19 +342,24 @@ SetStepError:
         If dvTreeHeads Is Nothing Then
             intCurDVPos = 0
         Else
-            ' The position is read before the refill, because the view it belongs to is replaced
-            ' below.
+            ' The position is read before the refill, because the refill resets it.
             intCurDVPos = Me.BindingContext(dvTreeHeads).Position
         End If
 
-        dsTreeHeads = New DataSet
-        daTreeHeads.Fill(dsTreeHeads, "treeheads")
-        dtTreeHeads = dsTreeHeads.Tables("treeheads")
-        dvTreeHeads = dtTreeHeads.DefaultView
+        If dvTreeHeads IsNot Nothing AndAlso dtgTreeHeads.DataSource Is dvTreeHeads Then
+            ' Filled again in place, so the tree description boxes stay bound to the view.
+            dtTreeHeads.Clear()
+            daTreeHeads.Fill(dsTreeHeads, "treeheads")
+        Else
+            dsTreeHeads = New DataSet
+            daTreeHeads.Fill(dsTreeHeads, "treeheads")
+            dtTreeHeads = dsTreeHeads.Tables("treeheads")
+            dvTreeHeads = dtTreeHeads.DefaultView
 
-        AddHandler dtTreeHeads.ColumnChanging, AddressOf OnDataChanged
+            AddHandler dtTreeHeads.ColumnChanging, AddressOf OnDataChanged
 
-        dtgTreeHeads.DataSource = dvTreeHeads
+            dtgTreeHeads.DataSource = dvTreeHeads
+        End If
 
         ' Return the current position in the default DataView (if there was one)
         Me.BindingContext(dvTreeHeads).Position = intCurDVPos
@@ -384,7 +429,7 @@ SetStepError:
 
         If cmdApply.Enabled Then
             ' Axe the user from a stupid error: fill in and leave the last frame without applying it!
-            tabDisplayOptions.SelectedIndex = 4
+            tabDisplayOptions.SelectedIndex = tbFamilyTrees
             ApplyTreeDefinition()
             ' Test for cancellation of a new treehead
             If txtName.Text = "" Then

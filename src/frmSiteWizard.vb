@@ -70,11 +70,10 @@ Partial Friend Class frmSiteWizard
     Const DIR_BACK As Integer = 1
     Const DIR_NEXT As Integer = 2
     ''' <summary>
-    ''' tbShowHide and tbFamilyTrees reuse the numbers 3 and 4, which also belong to
-    ''' BTN_BACK/BTN_NEXT and STEP_3/STEP_4. The name, not the value, says which set is meant.
+    ''' The indices of the Show/Hide Information and Family Trees pages in tabDisplayOptions.
     ''' </summary>
-    Const tbShowHide As Integer = 3
-    Const tbFamilyTrees As Integer = 4
+    Const tbShowHide As Integer = 4
+    Const tbFamilyTrees As Integer = 2
 
     'Define the form title
     Const FRM_TITLE As String = "Create Web Pages Wizard"
