@@ -92,6 +92,7 @@ Partial Friend Class frmSetups
         Dim OrigSetupName As String
         Dim NewSetupName As String
         Dim TestDV As DataView
+        Dim cmd As System.Data.OleDb.OleDbCommand
         ' InputBox returns an empty string on Cancel, so Cancel and a blank entry both leave
         ' the name unchanged.
         OrigSetupName = Trim(CType(drvWebSiteInfo.Item("SetupName"), String))
@@ -112,6 +113,13 @@ Partial Friend Class frmSetups
                 Exit Sub
             End If
         End If
+        ' The setup's trees and items to include are kept under its name as well.
+        For Each strTable As String In New String() {"TreeHeads", "SelectedItems"}
+            cmd = New System.Data.OleDb.OleDbCommand("UPDATE " & strTable & " SET SetupName = @NewName WHERE SetupName = @SetupName", cnnFamily)
+            cmd.Parameters.Add("@NewName", NewSetupName)
+            cmd.Parameters.Add("@SetupName", drvWebSiteInfo.Item("SetupName"))
+            cmd.ExecuteNonQuery()
+        Next
         drvWebSiteInfo.Item("SetupName") = NewSetupName
         drvWebSiteInfo.EndEdit()
         daWebSiteInfo.Update(dsWebSiteInfo, "websiteinfo")
@@ -216,6 +224,9 @@ Partial Friend Class frmSetups
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
         Dim frmNS As New frmNewSetup
         frmNS.ShowDialog()
+        ' frmNewSetup reads the setups again and binds the list to the new view.
+        AddHandler Me.BindingContext.Item(dvWebSiteInfo).PositionChanged, AddressOf Position_Changed
+        cmdDelete.Enabled = dvWebSiteInfo.Count > 1
         Me.Cursor = System.Windows.Forms.Cursors.Default
     End Sub
     Private Sub Position_Changed(ByVal sender As Object, ByVal e As System.EventArgs)
