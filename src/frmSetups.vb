@@ -83,8 +83,8 @@ Partial Friend Class frmSetups
             ' left.
             If dvWebSiteInfo.Count = 1 Then cmdDelete.Enabled = False
             ' The deleted row view is gone, so the current row is read again from the
-            ' selection that is now shown.
-            drvWebSiteInfo = dvWebSiteInfo.Item(lbxSetups.SelectedIndex)
+            ' position that is now current (the list may be left with no selection).
+            drvWebSiteInfo = dvWebSiteInfo.Item(Me.BindingContext.Item(dvWebSiteInfo).Position)
         End If
     End Sub
 

@@ -44,7 +44,7 @@ Public Class WizardTests
         Assert.Equal({"Default", "Smith"}, SetupNames())
         Assert.Equal(2 * 6, Scalar("SELECT COUNT(*) FROM SelectedItems"))
         Assert.Equal(2, Scalar("SELECT COUNT(*) FROM TreeHeads"))
-        ' Rename the first one, delete the new one.
+        ' Rename the new one, delete the first one.
         Using ans As New DialogAnswerer("Yes")
             ans.OnForm = Function(frm)
                              lstForms.Add(frm)
@@ -52,9 +52,9 @@ Public Class WizardTests
                              frm.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
                              Return True
                          End Function
-            frmS.lbxSetups.SelectedIndex = 0
-            frmS.cmdRename.PerformClick()
             frmS.lbxSetups.SelectedIndex = 1
+            frmS.cmdRename.PerformClick()
+            frmS.lbxSetups.SelectedIndex = 0
             frmS.cmdDelete.PerformClick()
             Assert.Equal(1, ans.Messages.Count)
         End Using
