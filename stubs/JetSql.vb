@@ -267,7 +267,7 @@ Namespace Global.System.Data.OleDb
                 ElseIf IsWord(strToken, "@@IDENTITY") Then
                     lstTokens(i) = "last_insert_rowid()"
                 ElseIf IsWord(strToken, "DISTINCTROW") Then
-                    lstTokens(i) = ""
+                    lstTokens(i) = "DISTINCT"
                 ElseIf strToken = "*" AndAlso PrevToken(lstTokens, i) >= 0 AndAlso IsWord(lstTokens(PrevToken(lstTokens, i)), "DELETE") Then
                     lstTokens(i) = ""
                 ElseIf strToken.StartsWith("@") OrElse strToken = "?" Then
