@@ -1,0 +1,2 @@
+// What the browser can do, for picpage.js.
+var is_player = (typeof HTMLMediaElement != "undefined");
