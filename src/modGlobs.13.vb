@@ -176,7 +176,7 @@ Partial Module modGlobs
         vbTab & vbTab & "<A HREF=""javascript: showSource('" & strKey & _
         "')"" TITLE=""" & dicCaptions("SOURCE4EVENT") & _
         """ STYLE=""font-family: cursive; font-size: medium; font-style: italic"">" & dicCaptions("SOURCE1STLETTER") & "</A>" & _
-           vbTab & "<TD>")
+           vbTab & "</TD>")
       End If
       dtrSource.Close()
 
@@ -399,6 +399,7 @@ Partial Module modGlobs
               cmdSource.Parameters("@Referer").Value = strKey
               dtrSource = cmdSource.ExecuteReader()
               If dtrSource.HasRows Then
+                MakeSourcePage(strKey, dtrSource, strExportDir)
                 strFragment = "<A HREF=""javascript: showSource('" & strKey & _
                     "')"" TITLE=""" & dicCaptions("SOURCE4FAMILY") & _
                     """ STYLE=""font-family: cursive; font-size: medium; font-style: italic"">" & dicCaptions("SOURCE1STLETTER") & "</A>"
@@ -464,7 +465,7 @@ Partial Module modGlobs
                   vbTab & vbTab & "<A HREF=""javascript: showSource('" & strKey & _
                   "')"" TITLE=""" & dicCaptions("SOURCE4EVENT") & _
                   """ STYLE=""font-family: cursive; font-size: medium; font-style: italic"">" & dicCaptions("SOURCE1STLETTER") & "</A>" & _
-                     vbTab & "<TD>")
+                     vbTab & "</TD>")
                 End If
                 dtrSource.Close()
 

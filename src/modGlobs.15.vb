@@ -230,7 +230,7 @@ Partial Module modGlobs
                 ' A spouse who is private while HideLiving is on, or who is in
                 ' dicEffectivelyHidden, gets no line. That family's children are also skipped
                 ' through the flag tested below.
-                If Not (clsSpouse.PrivacyApplies And drvWebSiteInfo("HideLiving")) And _
+                If Not (clsSpouse.PrivacyApplies And intHideLiving = 1) And _
                         Not dicEffectivelyHidden.Contains(CStr(intSpouseId)) Then
 
                     blnThereIsAttachedParents = False
@@ -301,7 +301,7 @@ Partial Module modGlobs
 
                 For Each dtrChild In tblChildList.Rows
                     clsChild = New clsIndiInfo(dtrChild("ChildId"), drvWebSiteInfo("SetupName"))
-                    If Not (clsChild.PrivacyApplies And drvWebSiteInfo("HideLiving")) And _
+                    If Not (clsChild.PrivacyApplies And intHideLiving = 1) And _
                              Not dicEffectivelyHidden.Contains(CStr(dtrChild("ChildId"))) Then
                         intNewIndiId = dtrChild("ChildId")
                         intNewGen = intCurrGen + 1

@@ -388,9 +388,9 @@ Partial Module modGlobs
                 srOut.WriteLine("</TABLE>")
                 srOut.WriteLine("<BR>")
             End If
-            srOut.WriteLine("<BODY>")
-            srOut.WriteLine("<HTML>")
         Loop
+        srOut.WriteLine("</BODY>")
+        srOut.WriteLine("</HTML>")
         ' Close flushes the buffered writer, so output written above may not be on disk until this
         ' point.
         srOut.Close()

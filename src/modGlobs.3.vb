@@ -158,7 +158,7 @@ Partial Module modGlobs
                 .Add("@FontFamily", OleDbType.VarWChar).Value = (initFontFamily)
                 .Add("@FontSize", OleDbType.Integer).Value = CType(3, Int32)
                 .Add("@IndexByFirstLetters", OleDbType.Boolean).Value = CType(True, Boolean)
-                .Add("@EmblemFiletype", OleDbType.VarWChar).Value = (".gif")
+                .Add("@EmblemFiletype", OleDbType.VarWChar).Value = ("gif")
                 .Add("@EmblemCaption", OleDbType.VarWChar).Value = ("")
 
                 ' The emblem is read from the graphics folder beside the application folder; if
@@ -166,7 +166,7 @@ Partial Module modGlobs
                 Dim strImagePath As String = Path.Combine(objAppFolder, "..", "graphics", "tree.gif")
                 Dim Bitmap1 As System.Drawing.Image = System.Drawing.Image.FromFile(strImagePath)
                 Dim mStream As New System.IO.MemoryStream()
-                ' Re-encodes the picture as GIF bytes to match the ".gif" emblem file type stored
+                ' Re-encodes the picture as GIF bytes to match the "gif" emblem file type stored
                 ' above.
                 Bitmap1.Save(mStream, System.Drawing.Imaging.ImageFormat.Gif)
 
