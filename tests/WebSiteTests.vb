@@ -111,10 +111,13 @@ Public Class WebSiteTests
     Private Shared Function NewSite(strName As String, ParamArray objTrees As Object()) As String
         Dim strFile As String = NewFamilyFile(strName)
         Dim strDir As String = Path.GetDirectoryName(strFile)
-        File.WriteAllText(Path.Combine(strDir, "family.ged"), GEDCOM.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf))
+        File.WriteAllText(Path.Combine(strDir, "family.ged"), GEDCOM.Replace(vbLf, vbCrLf))
         strFamFilePathName = strFile
         frmAlbumInst = New FamiliaBuilder.frmAlbum
-        Assert.True(ImportGEDCOM(Path.Combine(strDir, "family.ged")))
+        Using ans As New DialogAnswerer()
+            Assert.True(ImportGEDCOM(Path.Combine(strDir, "family.ged")))
+            Assert.Empty(ans.Messages)
+        End Using
         frmProgressInst.Close()
         InitWebSiteInfo("Site")
         InitSelectedItemsTable("Site")
@@ -154,7 +157,7 @@ Public Class WebSiteTests
     ''' <summary>Builds the setup "Site" with a few English captions.</summary>
     Private Shared Sub Build()
         strTonguesDir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "tongues")).FullName
-        File.WriteAllText(Path.Combine(strTonguesDir, "en.txt"), "DESCENDANTSOF" & vbTab & "Descendants of" & vbCrLf & "FATHER" & vbTab & "Father")
+        File.WriteAllText(Path.Combine(strTonguesDir, "en.txt"), "DESCENDANTSOF" & vbTab & "Descendants of")
         Using frm As New FamiliaBuilder.frmSiteWizard, ans As New DialogAnswerer()
             frm.LoadLanguage("en")
             BuildWebSite("Site")
@@ -165,7 +168,7 @@ Public Class WebSiteTests
     <Fact>
     Public Sub FinishBuildsTheSiteAndBuildsItAgainTheSame()
         Dim strSite As String = NewSite("website", 1, "Outline", 3, "Descendant Tree", 1, "CollapsiTree")
-        Sql("INSERT INTO HiddenIndis (PrimInd, SetupId, IndiId, WithOffspring) VALUES ('6_1', 2, 6, False)")
+        Sql("INSERT INTO HiddenIndis (PrimInd, SetupId, IndiId, WithOffspring) SELECT '6_2', SetupId, 6, False FROM WebSiteInfo WHERE SetupName = 'Site'")
         Build()
         Dim dicPages As Dictionary(Of String, String) = ReadSite(strSite)
         Assert.True(dicPages.ContainsKey("index.html"))
@@ -179,7 +182,7 @@ Public Class WebSiteTests
             Next
         Next
         Dim strAll As String = String.Join(vbLf, dicPages.Values)
-        For Each strSeen As String In {"John Smith", "Peter Smith", "Tom Smith", "1850", "Boston", "John was a carpenter.", "Parish register of Boston", "Marriage records", "Wedding day", "Taken in the garden"}
+        For Each strSeen As String In {"Descendants of", "John Smith", "Peter Smith", "Tom Smith", "1850", "Boston", "John was a carpenter.", "Parish register of Boston", "Marriage records", "Wedding day", "Taken in the garden"}
             Assert.Contains(strSeen, strAll)
         Next
         Assert.DoesNotContain("Rose", strAll)
@@ -253,7 +256,7 @@ Public Class WebSiteTests
     Public Sub TreesLeaveOutTheHiddenAndThoseUnderThePrivacyAge()
         Dim strSite As String = NewSite("websitehidden", 1, "Outline", 1, "Descendant Tree", 1, "CollapsiTree")
         ' Peter hidden with his spouse and offspring; Lucy (born 1990) is living.
-        Sql("INSERT INTO HiddenIndis (PrimInd, SetupId, IndiId, WithOffspring) VALUES ('3_2', 2, 3, True)")
+        Sql("INSERT INTO HiddenIndis (PrimInd, SetupId, IndiId, WithOffspring) SELECT '3_2', SetupId, 3, True FROM WebSiteInfo WHERE SetupName = 'Site'")
         Build()
         Dim strAll As String = String.Join(vbLf, ReadSite(strSite).Values)
         Assert.Contains("Rose Smith", strAll)
