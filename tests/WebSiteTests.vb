@@ -123,6 +123,7 @@ Public Class WebSiteTests
         InitSelectedItemsTable("Site")
         Sql("INSERT INTO SelectedItems (SetupName, Fact, Label, Type, ShowInChart, BeforeItem, BeforePlace, AfterItem, Private, ItemsTable) " &
             "SELECT 'Site', Num, Label, 'dp', True, 'b.', 'in', ';', False, 'IndiEvents' FROM SchemaIndi WHERE Tag IN ('BIRT', 'DEAT')")
+        Sql("INSERT INTO WebAddr (Id, Email1, Email2, WebPage) VALUES (1, 'john@example.org', '', '')")
         Sql("UPDATE WebSiteInfo SET PersPages = 1, HideLiving = 1, WebPageFolder = @Folder WHERE SetupName = 'Site'", Path.Combine(strDir, "site"))
         For i As Integer = 0 To objTrees.Length - 1 Step 2
             InitTreeHeads("Site")
@@ -182,7 +183,7 @@ Public Class WebSiteTests
             Next
         Next
         Dim strAll As String = String.Join(vbLf, dicPages.Values)
-        For Each strSeen As String In {"Descendants of", "John Smith", "Peter Smith", "Tom Smith", "1850", "Boston", "John was a carpenter.", "Parish register of Boston", "Marriage records", "Wedding day", "Taken in the garden"}
+        For Each strSeen As String In {"Descendants of", "John Smith", "Peter Smith", "Tom Smith", "1850", "Boston", "John was a carpenter.", "mailto:john@example.org", "Parish register of Boston", "Marriage records", "Wedding day", "Taken in the garden"}
             Assert.Contains(strSeen, strAll)
         Next
         Assert.DoesNotContain("Rose", strAll)
