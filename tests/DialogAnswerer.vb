@@ -15,6 +15,8 @@ Public Class DialogAnswerer
     Public ReadOnly Answers As New Queue(Of String)
     ''' <summary>The type names of the forms seen shown.</summary>
     Public ReadOnly Seen As New HashSet(Of String)
+    ''' <summary>The forms any answerer saw shown since the test began.</summary>
+    Friend Shared ReadOnly FormsShown As New List(Of Form)
     Public OnForm As Func(Of Form, Boolean)
     Private ReadOnly lstHandled As New List(Of Form)
     Private ReadOnly lstActive As New List(Of Form)
@@ -33,6 +35,7 @@ Public Class DialogAnswerer
             If Not frm.Visible OrElse lstHandled.Contains(frm) OrElse lstActive.Contains(frm) Then Continue For
             Dim typForm As Type = frm.GetType()
             Seen.Add(typForm.Name)
+            If Not FormsShown.Contains(frm) Then FormsShown.Add(frm)
             Dim frmAnswered As Form = frm
             If typForm.Name = "MessageBoxForm" Then
                 lstHandled.Add(frm)
@@ -77,5 +80,20 @@ Public Class DialogAnswerer
 
     Public Sub Dispose() Implements IDisposable.Dispose
         tmrWatch.Dispose()
+    End Sub
+End Class
+
+''' <summary>
+''' A test class whose tests show the program's forms: each test disposes those it showed, since
+''' Mono's finalizer fails on a form still owned by another when the test run ends.
+''' </summary>
+Public MustInherit Class FormsTest
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frm As Form In Enumerable.Reverse(DialogAnswerer.FormsShown.ToList())
+            frm.Dispose()
+        Next
+        DialogAnswerer.FormsShown.Clear()
     End Sub
 End Class

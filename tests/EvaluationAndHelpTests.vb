@@ -2,6 +2,7 @@ Imports FamiliaBuilder
 
 ''' <summary>The evaluation dialog with its ordering and registration forms, Help, About and the splash.</summary>
 Public Class EvaluationAndHelpTests
+    Inherits FormsTest
 
     Private Shared Function Browsers() As List(Of frmWebBrowser)
         Return Application.OpenForms.OfType(Of frmWebBrowser)().ToList()

@@ -2,6 +2,7 @@ Imports FamiliaBuilder
 
 ''' <summary>The family file's jobs: New, Open, the start, Save As, Properties and Exit.</summary>
 Public Class FamilyFileTests
+    Inherits FormsTest
 
     Private Shared Function LastFamilyFile() As String
         Return GetSetting("FamiliaBuilder", "OpenCreateFamFile", "LastFamilyFile", "")

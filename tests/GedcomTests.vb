@@ -6,6 +6,7 @@ Imports FamiliaBuilder.modGlobs
 ''' individuals with Contact Info, the "Cats" sample, and the reader's rules the import rests on.
 ''' </summary>
 Public Class GedcomTests
+    Inherits FormsTest
 
     Private Shared ReadOnly strSmiths As String() = {
         "0 HEAD", "1 _SCHEMA", "2 INDI", "3 _FA1", "4 LABL Favourite food",

@@ -14,13 +14,14 @@ Public Module TestFamily
         Return strDir
     End Function
 
-    ''' <summary>A new family file, left open as cnnFamily and named by strFamFilePathName, as
-    ''' File > New leaves it.</summary>
+    ''' <summary>A new family file, left open as cnnFamily and named by strFamFilePathName, with no
+    ''' name index yet, as File > New leaves it.</summary>
     Public Function NewFamilyFile(strName As String) As String
         Dim strFile As String = IO.Path.Combine(TestFolder(strName), strName & ".fff")
         FamiliaBuilder.modGlobs.strFamFilePathName = strFile
         Using ans As New DialogAnswerer()
             Assert.True(FamiliaBuilder.modGlobs.CreateDB(strFile))
+            FamiliaBuilder.modGlobs.dtIndex = Nothing
             Assert.True(ans.Messages.Count = 0, String.Join(" | ", ans.Messages))
         End Using
         Return strFile

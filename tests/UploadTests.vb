@@ -3,6 +3,7 @@
 ''' started and stopped by the test.
 ''' </summary>
 Public Class UploadTests
+    Inherits FormsTest
 
     <Fact>
     Public Sub SmartUploadSendsTheSiteThenWhatChangedAndReportsErrors()

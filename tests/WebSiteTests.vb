@@ -7,6 +7,7 @@ Imports FamiliaBuilder.modGlobs
 ''' and reads the pages back.
 ''' </summary>
 Public Class WebSiteTests
+    Inherits FormsTest
 
     ' Five generations: John+Mary > Peter+Ann (and Rose) > Paul > Tom > Lucy, born 1990 and living.
     Private Const GEDCOM As String = "0 HEAD
@@ -155,10 +156,8 @@ Public Class WebSiteTests
         Return Directory.GetFiles(strSite, "*.htm*").ToDictionary(Function(f) Path.GetFileName(f), Function(f) File.ReadAllText(f))
     End Function
 
-    ''' <summary>Builds the setup "Site" with a few English captions.</summary>
+    ''' <summary>Builds the setup "Site" with its English captions.</summary>
     Private Shared Sub Build()
-        strTonguesDir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "tongues")).FullName
-        File.WriteAllText(Path.Combine(strTonguesDir, "en.txt"), "DESCENDANTSOF" & vbTab & "Descendants of")
         Using frm As New FamiliaBuilder.frmSiteWizard, ans As New DialogAnswerer()
             frm.LoadLanguage("en")
             BuildWebSite("Site")

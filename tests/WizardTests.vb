@@ -5,16 +5,7 @@ Imports FamiliaBuilder
 ''' with the people of a small GEDCOM imported by the program's own code.
 ''' </summary>
 Public Class WizardTests
-    Implements IDisposable
-
-    ''' <summary>The dialogs the program opened and left undisposed; each test disposes them.</summary>
-    Private ReadOnly lstForms As New List(Of Form)
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In Enumerable.Reverse(lstForms)
-            frm.Dispose()
-        Next
-    End Sub
+    Inherits FormsTest
 
     <Fact>
     Public Sub SetupsNewCopyRenameDelete()
@@ -23,7 +14,6 @@ Public Class WizardTests
         ' its wizard left with Cancel.
         Using ans As New DialogAnswerer(Nothing, Nothing, "Yes")
             ans.OnForm = Function(frm)
-                             lstForms.Add(frm)
                              If TypeOf frm Is frmNewSetup Then
                                  Dim frmNS As frmNewSetup = frm
                                  Later(frm, Sub()
@@ -42,12 +32,11 @@ Public Class WizardTests
             Assert.Equal(3, ans.Messages.Count)
         End Using
         Assert.Equal({"Default", "Smith"}, SetupNames())
-        Assert.Equal(2 * 6, Scalar("SELECT COUNT(*) FROM SelectedItems"))
-        Assert.Equal(2, Scalar("SELECT COUNT(*) FROM TreeHeads"))
+        Assert.Equal(2 * 6, Sql("SELECT COUNT(*) FROM SelectedItems"))
+        Assert.Equal(2, Sql("SELECT COUNT(*) FROM TreeHeads"))
         ' Rename the new one, delete the first one.
         Using ans As New DialogAnswerer("Yes")
             ans.OnForm = Function(frm)
-                             lstForms.Add(frm)
                              frm.Controls.OfType(Of TextBox).Single().Text = "Jones"
                              frm.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
                              Return True
@@ -59,8 +48,8 @@ Public Class WizardTests
             Assert.Equal(1, ans.Messages.Count)
         End Using
         Assert.Equal({"Jones"}, SetupNames())
-        Assert.Equal("Jones", Scalar("SELECT SetupName FROM WebSiteInfo"))
-        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM TreeHeads WHERE SetupName <> 'Jones'"))
+        Assert.Equal("Jones", Sql("SELECT SetupName FROM WebSiteInfo"))
+        Assert.Equal(0, Sql("SELECT COUNT(*) FROM TreeHeads WHERE SetupName <> 'Jones'"))
         Assert.False(frmS.cmdDelete.Enabled)
         frmS.Close()
     End Sub
@@ -72,14 +61,13 @@ Public Class WizardTests
         Dim strSeen As String = ""
         Using ans As New DialogAnswerer()
             ans.OnForm = Function(frm)
-                             lstForms.Add(frm)
                              If TypeOf frm Is frmNewSetup Then
                                  Later(frm, Sub()
                                                 CType(frm, frmNewSetup).txtSetupName.Text = "Smith"
                                                 CType(frm, frmNewSetup).cmdOK.PerformClick()
                                             End Sub)
                              ElseIf TypeOf frm Is frmPeople Then
-                                 CType(frm, frmPeople).txtName.Text = "Smith, P"
+                                 CType(frm, frmPeople).txtName.Text = "Smith, J"
                                  CType(frm, frmPeople).cmdOK.PerformClick()
                              Else
                                  Dim wiz As frmSiteWizard = frm
@@ -107,7 +95,6 @@ Public Class WizardTests
         ' Edit/Run shows what Finish stored.
         Using ans As New DialogAnswerer()
             ans.OnForm = Function(frm)
-                             lstForms.Add(frm)
                              Dim wiz As frmSiteWizard = frm
                              strSeen = wiz.cboTongues.Text & "|" & wiz.txtSiteTitle.Text & "|" & wiz.dtgTreeHeads(0, 0) & "|" & wiz.txtTreeHeadId.Text & "|" & wiz.lblWebPageFolder.Text
                              wiz.cmdNav(1).PerformClick()
@@ -116,11 +103,10 @@ Public Class WizardTests
             frmS.cmdEditRun.PerformClick()
             Assert.Empty(ans.Messages)
         End Using
-        Assert.Equal("Español|Nuestra historia familiar|Smith,  Peter|3|" & strLoc & "\site", strSeen)
+        Assert.Equal("Español|Nuestra historia familiar|Smith,  John|1|" & strLoc & "\site", strSeen)
         ' Cancel after a change asks, and leaves the setup as it was.
         Using ans As New DialogAnswerer("Yes")
             ans.OnForm = Function(frm)
-                             lstForms.Add(frm)
                              Dim wiz As frmSiteWizard = frm
                              Later(frm, Sub()
                                             wiz.cmdNav(4).PerformClick()
@@ -133,7 +119,7 @@ Public Class WizardTests
             Assert.Single(ans.Messages)
         End Using
         Assert.Null(dtWebSiteInfo.GetChanges())
-        Assert.Equal("es", Scalar("SELECT Tongue FROM WebSiteInfo WHERE SetupName = 'Smith'"))
+        Assert.Equal("es", Sql("SELECT Tongue FROM WebSiteInfo WHERE SetupName = 'Smith'"))
         frmS.Close()
     End Sub
 
@@ -144,7 +130,6 @@ Public Class WizardTests
         ' Yes: delete the first (headless) tree.
         Using ans As New DialogAnswerer("Yes")
             ans.OnForm = Function(frm)
-                             lstForms.Add(frm)
                              If TypeOf frm Is frmPeople Then
                                  CType(frm, frmPeople).txtName.Text = "Smith, J"
                                  CType(frm, frmPeople).cmdOK.PerformClick()
@@ -207,7 +192,6 @@ Public Class WizardTests
         ' Edit/Run shows what Save stored.
         Using ans As New DialogAnswerer()
             ans.OnForm = Function(frm)
-                             lstForms.Add(frm)
                              Dim wiz As frmSiteWizard = frm
                              strSeen = String.Join("|", dtTreeHeads.Rows(0).ItemArray.Take(4)) & "|" & wiz.chkPersPage.Checked & "|" & wiz.cboPageStyle.Text & "|" &
                                  dtSelectedItems.Rows.Count & ":" & dtSelectedItems.Rows(6)("Label").Trim() & dtSelectedItems.Rows(6)("AfterItem").Trim() & "|" &
@@ -229,7 +213,6 @@ Public Class WizardTests
         wiz.Show(frmS)
         Using ans As New DialogAnswerer()
             ans.OnForm = Function(frm)
-                             lstForms.Add(frm)
                              CType(frm, frmPeople).txtName.Text = "Brown"
                              CType(frm, frmPeople).cmdOK.PerformClick()
                              Return True
@@ -311,12 +294,6 @@ Public Class WizardTests
         frmSetupsInst = New frmSetups
         frmSetupsInst.Show()
         Return frmSetupsInst
-    End Function
-
-    ''' <summary>Runs SQL on the family file through the program's own OleDbCommand.</summary>
-    Private Shared Function Scalar(strSql As String) As Object
-        Dim cmd As Object = Activator.CreateInstance(GetType(modGlobs).Assembly.GetType("System.Data.OleDb.OleDbCommand"), strSql, cnnFamily)
-        Return cmd.ExecuteScalar()
     End Function
 
 End Class
