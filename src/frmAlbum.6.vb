@@ -101,7 +101,7 @@ Partial Public Class frmAlbum
             'Filter Filename
             If .Item("FilenameFilter") And Not IsDBNull(.Item("FilenameContains")) Then
                 If strWhere <> "" Then strWhere = strWhere & " AND"
-                strWhere = strWhere & " AlbumTOC.Filename LIKE '%" & Replace(VB.Trim(.Item("FilenameContains")), "'", "''") & "%'"
+                strWhere = strWhere & " AlbumTOC.PicFilename LIKE '%" & Replace(VB.Trim(.Item("FilenameContains")), "'", "''") & "%'"
             End If
 
             'Filter ModifDate
