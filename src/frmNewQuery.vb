@@ -90,7 +90,7 @@ Friend Class frmNewQuery
             Cursor = Cursors.WaitCursor
             ' The clone source is the row at the current binding position. ItemArray copies every
             ' column, and then the name is replaced.
-            Dim drCurrent As DataRow = dvPicListQuery.Table.Rows(Me.BindingContext(drvPicListQuery).Position)
+            Dim drCurrent As DataRow = dvPicListQuery(Me.BindingContext(dvPicListQuery).Position).Row
             dr.ItemArray = drCurrent.ItemArray
             dr("QueryName") = txtQueryName.Text
         Else
@@ -116,6 +116,8 @@ Friend Class frmNewQuery
             dr("FilenameShow") = True
             dr("FilenameFilter") = False
             dr("FilenameSort") = 0
+            dr("CategoryShow") = False
+            dr("CategoryFilter") = False
             dr("ModifDateShow") = False
             dr("ModifDateFilter") = False
             dr("ModifDateSort") = 0
