@@ -24,7 +24,7 @@ Partial Friend Class frmQueryDef
         End Set
     End Property
 
-    Private Sub chkFilenameFilter_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub chkFilenameFilter_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkFilenameFilter.CheckStateChanged
         ' With Option Strict Off, CheckState converts to Boolean here: Unchecked (0) disables the
         ' criteria, and Checked or Indeterminate enable them.
         If chkFilenameFilter.CheckState Then
@@ -39,7 +39,7 @@ Partial Friend Class frmQueryDef
         drvPicListQuery.Item("FilenameFilter") = chkFilenameFilter.CheckState
     End Sub
 
-    Private Sub chkCategoryFilter_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub chkCategoryFilter_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkCategoryFilter.CheckStateChanged
         If chkCategoryFilter.CheckState Then
             lblCategoryIs.Enabled = True
             cboCategory.Enabled = True
@@ -50,7 +50,7 @@ Partial Friend Class frmQueryDef
         drvPicListQuery.Item("CategoryFilter") = chkCategoryFilter.CheckState
     End Sub
 
-    Private Sub chkFilenameShow_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub chkFilenameShow_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkFilenameShow.CheckStateChanged
         drvPicListQuery.Item("FilenameShow") = chkFilenameShow.CheckState
     End Sub
 
@@ -301,12 +301,12 @@ Partial Friend Class frmQueryDef
         drvPicListQuery.Item("Place") = dcbPlace.Text
     End Sub
 
-    Private Sub dtpModifDateFrom_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        drvPicListQuery.Item("ModifDateFrom") = dtpModifDateFrom
+    Private Sub dtpModifDateFrom_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles dtpModifDateFrom.ValueChanged
+        drvPicListQuery.Item("ModifDateFrom") = dtpModifDateFrom.Value
     End Sub
 
-    Private Sub dtpModifDateTo_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        drvPicListQuery.Item("ModifDateTo") = dtpModifDateTo
+    Private Sub dtpModifDateTo_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles dtpModifDateTo.ValueChanged
+        drvPicListQuery.Item("ModifDateTo") = dtpModifDateTo.Value
     End Sub
 
     'Handles frmQueryDef.Load
@@ -470,7 +470,7 @@ Partial Friend Class frmQueryDef
         cmdSave.Enabled = True
     End Sub
 
-    Private Sub txtFilenameContains_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtFilenameContains_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtFilenameContains.TextChanged
         drvPicListQuery.Item("FilenameContains") = txtFilenameContains.Text
     End Sub
 
