@@ -262,6 +262,9 @@ Partial Friend Class frmQueryDef
         ' editing the same query after the reload.
         BindingContext(dvPicListQuery).Position = intRowNumberDuplicate
         drvPicListQuery = dvPicListQuery(intRowNumberDuplicate)
+        ' The controls are still bound to the view that the reload replaced, so they are bound to
+        ' the new one, or their later edits would not reach the row that OK saves.
+        RebindControls(Me)
         cmdSave.Enabled = False
     End Sub
 
@@ -516,6 +519,20 @@ Partial Friend Class frmQueryDef
         If dcbPlace.Focus() And Not blnLoadingClosing Then
             drvPicListQuery.Item("Place") = dcbPlace.Text
         End If
+    End Sub
+
+    Private Sub RebindControls(ByVal ctlParent As Control)
+        Dim bndOld As Binding
+        For Each ctl As Control In ctlParent.Controls
+            For Each bndOld In New ArrayList(ctl.DataBindings)
+                ' Mono leaves a removed binding on the control's events; with its manager suspended
+                ' it no longer writes the replaced row back into the controls.
+                bndOld.BindingManagerBase.SuspendBinding()
+                ctl.DataBindings.Remove(bndOld)
+                ctl.DataBindings.Add(New Binding(bndOld.PropertyName, dvPicListQuery, bndOld.BindingMemberInfo.BindingField))
+            Next
+            RebindControls(ctl)
+        Next
     End Sub
 
     Private Sub SaveChanges()
