@@ -263,10 +263,11 @@ Partial Public Class frmAlbum
 
     ''' <summary>
     ''' The clicked item's text, the trimmed QueryName, becomes the active query, and the album list
-    ''' is reloaded with it.
+    ''' is reloaded with it. The column widths of the query left are saved first.
     ''' </summary>
     Public Sub QuerySelected(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim itmCurrent As MenuItem = CType(sender, MenuItem)
+        SaveColumnWidths(strQuery2Run)
         strQuery2Run = itmCurrent.Text
         tbbFilterName.Text = "Filter: " + strQuery2Run
         Me.TOCLoad()
