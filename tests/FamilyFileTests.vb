@@ -8,33 +8,6 @@ Public Class FamilyFileTests
         Return GetSetting("FamiliaBuilder", "OpenCreateFamFile", "LastFamilyFile", "")
     End Function
 
-    ''' <summary>Shows the main window as Sub Main does, on the remembered family file, and runs
-    ''' actShown once it is up; the answers queued by actShown are for what it opens.</summary>
-    Private Shared Function ShowAlbum(strRemembered As String, actShown As Action(Of frmAlbum, DialogAnswerer)) As DialogAnswerer
-        SaveSetting("FamiliaBuilder", "OpenCreateFamFile", "LastFamilyFile", strRemembered)
-        modGlobs.strFamFilePathName = ""
-        modGlobs.blnAlbumOpen = False
-        Dim ans As New DialogAnswerer()
-        Dim exFailed As Exception = Nothing
-        Using frm As New frmAlbum
-            ans.OnForm = Function(dlg)
-                             If dlg IsNot frm Then Return False
-                             ans.Messages.Clear()
-                             Try
-                                 actShown(frm, ans)
-                             Catch ex As Exception
-                                 exFailed = ex
-                             End Try
-                             If frm.Visible Then frm.Close()
-                             Return True
-                         End Function
-            frm.ShowDialog()
-        End Using
-        ans.Dispose()
-        If exFailed IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(exFailed).Throw()
-        Return ans
-    End Function
-
     <Fact>
     Public Sub NewFamilyFileCreatesTablesAndSeedRowsAndRefusesAnExistingName()
         Dim strFile As String = NewFamilyFile("new")

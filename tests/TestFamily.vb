@@ -37,6 +37,33 @@ Public Module TestFamily
         Return cmd.ExecuteScalar()
     End Function
 
+    ''' <summary>Shows the main window as Sub Main does, on the remembered family file, and runs
+    ''' actShown once it is up; the answers queued by actShown are for what it opens.</summary>
+    Public Function ShowAlbum(strRemembered As String, actShown As Action(Of FamiliaBuilder.frmAlbum, DialogAnswerer)) As DialogAnswerer
+        SaveSetting("FamiliaBuilder", "OpenCreateFamFile", "LastFamilyFile", strRemembered)
+        FamiliaBuilder.modGlobs.strFamFilePathName = ""
+        FamiliaBuilder.modGlobs.blnAlbumOpen = False
+        Dim ans As New DialogAnswerer()
+        Dim exFailed As Exception = Nothing
+        Using frm As New FamiliaBuilder.frmAlbum
+            ans.OnForm = Function(dlg)
+                             If dlg IsNot frm Then Return False
+                             ans.Messages.Clear()
+                             Try
+                                 actShown(frm, ans)
+                             Catch ex As Exception
+                                 exFailed = ex
+                             End Try
+                             If frm.Visible Then frm.Close()
+                             Return True
+                         End Function
+            frm.ShowDialog()
+        End Using
+        ans.Dispose()
+        If exFailed IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(exFailed).Throw()
+        Return ans
+    End Function
+
     ''' <summary>Clicks the main window's toolbar button with this tag.</summary>
     Public Sub ClickToolbar(frm As FamiliaBuilder.frmAlbum, strTag As String)
         Dim btn As ToolBarButton = frm.tlbActions.Buttons.Cast(Of ToolBarButton)().First(Function(b) CStr(b.Tag) = strTag)
