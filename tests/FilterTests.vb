@@ -3,6 +3,7 @@ Imports FamiliaBuilder
 ''' <summary>The file list filters: frmQueries, frmNewQuery, frmQueryDef, the toolbar's filter list
 ''' and the SQL that BuildQuery makes of a filter.</summary>
 Public Class FilterTests
+    Inherits FormsTest
 
     ''' <summary>A family of three generations (Adam and Eve, their son Cain with Ada, his son
     ''' Enoch; John apart) and four files: 1 a photo of Adam, 2 a PDF of Cain, 3 a clip of Enoch,
