@@ -445,7 +445,10 @@ Partial Public Class ctrFileRecord
             ' With three rows, removing row 2 leaves two and selects the new last row, row 1.
             ' Removing row 0 selects the former row 1, now row 0. Only the list view changes here.
             intIndex = .SelectedItems(0).Index
-            .Items.Remove(.SelectedItems(0))
+            ' Unselected first, the row is left while it is still in the list; Mono raises
+            ' SelectedIndexChanged when a selected row is removed, after it is gone.
+            .SelectedItems(0).Selected = False
+            .Items.RemoveAt(intIndex)
             If .Items.Count > 0 Then         'select the item that took the removed row's place
                 If intIndex = .Items.Count Then             'if removed last row
                     EnterPersonRow(.Items.Count - 1)        'remember row count is 1 less now

@@ -429,28 +429,15 @@ Partial Public Class ctrFileRecord
         lvFiles.SmallImageList = ilSmallIcons
 
         Dim g As System.Drawing.Graphics
-        Dim hI, hISmall As IntPtr
         Dim newIconLarge, newIcon As System.Drawing.Icon
         Dim imgThumb As System.Drawing.Image
         Dim li As ListViewItem
-        Dim shInfo, shInfoSmall As SHFILEINFO
 
-        shInfoSmall = New SHFILEINFO
-        ' The strings are pre-filled to the SizeConst lengths so the marshalled structure has the
-        ' size Win32 expects.
-        shInfoSmall.szDisplayName = New String(Chr(0), 260)
-        shInfoSmall.szTypeName = New String(Chr(0), 80)
-        ' Flag 1 asks the shell for the small icon. Without it, SHGFI_ICON alone returns the large
-        ' icon used below.
-        hISmall = SHGetFileInfo(strFileName, 0, shInfoSmall, Marshal.SizeOf(shInfoSmall), SHGFI_ICON Or 1)
-        newIcon = System.Drawing.Icon.FromHandle(shInfoSmall.hIcon)
+        ' The file's associated icon serves both lists; each list scales it to its own size.
+        newIcon = System.Drawing.Icon.ExtractAssociatedIcon(strFileName)
         ilSmallIcons.Images.Add(newIcon)
 
-        shInfo = New SHFILEINFO
-        shInfo.szDisplayName = New String(Chr(0), 260)
-        shInfo.szTypeName = New String(Chr(0), 80)
-        hI = SHGetFileInfo(strFileName, 0, shInfo, Marshal.SizeOf(shInfo), SHGFI_ICON)
-        newIconLarge = System.Drawing.Icon.FromHandle(shInfo.hIcon)
+        newIconLarge = newIcon
         ilLargeIcons.Images.Add(newIconLarge)
 
         imgThumb = New Bitmap(MAXTHUMBSIZE, MAXTHUMBSIZE)

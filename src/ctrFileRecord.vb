@@ -63,7 +63,7 @@ Partial Public Class ctrFileRecord
 
     Private intPrevPersInPicListIndex As Integer
     Private strPictureFName As String
-    Private sngImageStretchFactor As Single
+    Private sngImageStretchFactor As Single = 1     'no picture shown (clips, several files): marks are not scaled
     Private blnEditName As Boolean
     Private blnNewName As Boolean
     Private strEncodedDate As String
@@ -85,7 +85,7 @@ Partial Public Class ctrFileRecord
     ''' </summary>
     Private Const intOrigPointerHeight As Integer = 37
     Private blnWantPointer As Boolean
-    Private imgPointer As System.Drawing.Image
+    Private imgPointer As System.Drawing.Image = Image.FromStream(New IO.FileStream(strGraphicsDir & "\arrow.gif", IO.FileMode.Open, IO.FileAccess.Read))   'the arrow that marks a person
     Private sngMouseX As Single
     Private sngMouseY As Single
     Private sngMouseXOffset As Single
