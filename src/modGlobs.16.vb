@@ -356,6 +356,9 @@ Partial Module modGlobs
 
         intOrigW = imgPicture.Width
         intOrigH = imgPicture.Height
+        ' A picture that already fits the box keeps its size.
+        intW = intOrigW
+        intH = intOrigH
 
         ' fR is height over width. Example: 400x200 gives 0.5.
         fR = CSng(intOrigH) / CSng(intOrigW)
