@@ -201,8 +201,8 @@ RepeatMsg:
         If arrMatchingRows Is Nothing Then
             MsgBox("This picture list (selected by query '" & strQuery2Run & "') does not contain picture ID " & RecNum & ".", MsgBoxStyle.Exclamation, "No such picture")
         Else
-            'move to the matching row in the data view
-            Me.BindingContext(dvAlbum).Position = CInt(arrMatchingRows(0))
+            'move to the matching row in the data view, found by its keys in the view's own sort order
+            Me.BindingContext(dvAlbum).Position = dvAlbum.Find(New Object() {dvAlbum.Table.Select(strSearch)(0)(strActualSortColumn), RecNum})
         End If
     End Sub
 
