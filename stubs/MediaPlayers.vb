@@ -143,7 +143,7 @@ Namespace Global.AxQTOControlLib
         Private m_URL As String
         Private m_Movie As QTOLibrary.QTMovie
 
-        ''' <summary>A file that can't be opened leaves Movie as Nothing.</summary>
+        ''' <summary>A file that can't be opened as a movie leaves Movie as Nothing.</summary>
         Public Property URL As String
             Get
                 Return m_URL
@@ -151,9 +151,19 @@ Namespace Global.AxQTOControlLib
             Set(ByVal value As String)
                 m_URL = value
                 Text = value
-                m_Movie = If(System.IO.File.Exists(value), New QTOLibrary.QTMovie, Nothing)
+                m_Movie = If(IsMovie(value), New QTOLibrary.QTMovie, Nothing)
             End Set
         End Property
+
+        ''' <summary>A QuickTime file starts with an atom: four bytes of size, then its type.</summary>
+        Private Shared Function IsMovie(ByVal strFile As String) As Boolean
+            Dim bytHead(7) As Byte
+            If Not System.IO.File.Exists(strFile) Then Return False
+            Using fsMovie As System.IO.FileStream = System.IO.File.OpenRead(strFile)
+                fsMovie.Read(bytHead, 0, 8)
+            End Using
+            Return Array.IndexOf({"ftyp", "moov", "mdat", "wide", "free", "skip"}, System.Text.Encoding.ASCII.GetString(bytHead, 4, 4)) >= 0
+        End Function
 
         Public ReadOnly Property Movie As QTOLibrary.QTMovie
             Get
