@@ -13,6 +13,10 @@ Namespace Global.Scripting
 
     Public Class FileSystemObject
 
+        ''' <summary>The system's own character set, which an ASCII text file is written in; a text
+        ''' file begins with no byte order mark.</summary>
+        Private Shared ReadOnly m_Ansi As System.Text.Encoding = If(System.Text.Encoding.Default.CodePage = 65001, New System.Text.UTF8Encoding(False), System.Text.Encoding.Default)
+
         Private Shared Function LastSeparator(ByVal Path As String) As Integer
             Return Path.LastIndexOfAny(New Char() {"\"c, "/"c})
         End Function
@@ -49,13 +53,13 @@ Namespace Global.Scripting
 
         Public Function CreateTextFile(ByVal FileName As String, Optional ByVal Overwrite As Boolean = True, Optional ByVal Unicode As Boolean = False) As TextStream
             Dim fm As FileMode = If(Overwrite, FileMode.Create, FileMode.CreateNew)
-            Return New TextStream(New StreamWriter(New FileStream(FileName, fm, FileAccess.Write, FileShare.Read), If(Unicode, System.Text.Encoding.Unicode, System.Text.Encoding.Default)))
+            Return New TextStream(New StreamWriter(New FileStream(FileName, fm, FileAccess.Write, FileShare.Read), If(Unicode, System.Text.Encoding.Unicode, m_Ansi)))
         End Function
 
         Public Function OpenTextFile(ByVal FileName As String, Optional ByVal IOMode As IOMode = IOMode.ForReading, Optional ByVal Create As Boolean = False, Optional ByVal Format As Integer = 0) As TextStream
-            If IOMode = IOMode.ForReading Then Return New TextStream(New StreamReader(FileName, System.Text.Encoding.Default))
+            If IOMode = IOMode.ForReading Then Return New TextStream(New StreamReader(FileName, m_Ansi))
             If Not Create AndAlso Not System.IO.File.Exists(FileName) Then Throw New FileNotFoundException("File not found", FileName)
-            Return New TextStream(New StreamWriter(FileName, IOMode = IOMode.ForAppending, System.Text.Encoding.Default))
+            Return New TextStream(New StreamWriter(FileName, IOMode = IOMode.ForAppending, m_Ansi))
         End Function
     End Class
 

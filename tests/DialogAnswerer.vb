@@ -90,7 +90,7 @@ End Class
 Public MustInherit Class FormsTest
     Implements IDisposable
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
         For Each frm As Form In Enumerable.Reverse(DialogAnswerer.FormsShown.ToList())
             frm.Dispose()
         Next

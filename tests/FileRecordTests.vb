@@ -8,16 +8,11 @@ Imports FamiliaBuilder
 ''' they rest on. Each job runs in the main window on a family file with three imported people.
 ''' </summary>
 Public Class FileRecordTests
-    Implements IDisposable
+    Inherits FormsTest
 
     Private strDir As String
     ''' <summary>What failed in an answered dialog; the test fails with it when it ends.</summary>
     Private exInDialog As Exception
-    ''' <summary>
-    ''' The dialogs answered, disposed when the test ends: Mono's finalizer of a form lays out the form
-    ''' that owned it, and fails when that one is gone too.
-    ''' </summary>
-    Private ReadOnly lstAnswered As New List(Of Form)
 
 #Region "Helpers"
     ''' <summary>The main window on a new family file with three people, and files beside it.</summary>
@@ -67,7 +62,6 @@ Public Class FileRecordTests
                          ' A form that opened a dialog of its own while it loads waits for it.
                          Dim frmOpen As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
                          If frmOpen.Skip(frmOpen.IndexOf(f) + 1).Any(Function(o) o.Visible And o.Modal) Then Return False
-                         lstAnswered.Add(f)
                          f.BeginInvoke(New MethodInvoker(Sub()
                                                              Try
                                                                  act(CType(f, T))
@@ -114,7 +108,6 @@ Public Class FileRecordTests
         ans.OnForm = Function(f)
                          Dim txtInput As TextBox = f.Controls.OfType(Of TextBox)().FirstOrDefault()
                          If txtInput Is Nothing OrElse quTexts.Count = 0 Then Return onOther IsNot Nothing AndAlso onOther(f)
-                         lstAnswered.Add(f)
                          txtInput.Text = quTexts.Dequeue()
                          f.AcceptButton.PerformClick()
                          Return True
@@ -145,8 +138,8 @@ Public Class FileRecordTests
         Return Query(strSQL).Rows.Cast(Of DataRow)().Select(Function(dr) dr(0).ToString.Trim).ToArray()
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        lstAnswered.ForEach(Sub(f) f.Dispose())
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
         If exInDialog IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(exInDialog).Throw()
     End Sub
 #End Region
