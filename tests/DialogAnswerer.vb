@@ -31,6 +31,9 @@ Public Class DialogAnswerer
     ' The answers run after the tick, from the message loop: a timer does not tick again while
     ' its handler waits in a modal dialog.
     Private Sub tmrWatch_Tick(sender As Object, e As EventArgs) Handles tmrWatch.Tick
+        ' A form shown again, as a default instance is, is answered again.
+        lstHandled.RemoveAll(Function(f) Not f.Visible)
+        lstActive.RemoveAll(Function(f) Not f.Visible)
         For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not frm.Visible OrElse lstHandled.Contains(frm) OrElse lstActive.Contains(frm) Then Continue For
             Dim typForm As Type = frm.GetType()
