@@ -370,7 +370,9 @@ Partial Public Class ctrFileRecord
          ' on screen - into the physical size it will have in the albums.
          sngImageStretchFactor = CSng(picPhoto.Height) / CSng(intPicHeight)
 
-         picPhoto.Image = imgPicture
+         ' A 32-bit copy is shown: Mono's libgdiplus leaves a 24-bit picture (every stored JPEG)
+         ' undrawn on screen when it is shown at its own size.
+         picPhoto.Image = New Bitmap(imgPicture)
          picPhoto.Visible = True
 
          ShowOrHidePointer()
