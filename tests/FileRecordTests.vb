@@ -114,25 +114,12 @@ Public Class FileRecordTests
                      End Function
     End Sub
 
-    Private Shared Sub Press(tlb As Windows.Forms.ToolBar, tbb As ToolBarButton)
-        GetType(Windows.Forms.ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tlb, {New ToolBarButtonClickEventArgs(tbb)})
-    End Sub
-
     ''' <summary>Clicks the header of a column of the main window's list.</summary>
     Private Shared Sub ClickHeader(frm As frmAlbum, intColumn As Integer)
         Dim recCell As Rectangle = frm.dtgTOC.GetCellBounds(0, intColumn)
         GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.dtgTOC,
             {New MouseEventArgs(MouseButtons.Left, 1, recCell.Left + 5, recCell.Top - 5, 0)})
     End Sub
-
-    Private Shared Function Query(strSQL As String) As DataTable
-        ' The family file's own OleDb types, named as System.Data's are, are reached through the connection.
-        Dim asmOleDb As Assembly = modGlobs.cnnFamily.GetType().Assembly
-        Dim ds As New DataSet
-        Dim objCommand As Object = Activator.CreateInstance(asmOleDb.GetType("System.Data.OleDb.OleDbCommand"), strSQL, modGlobs.cnnFamily)
-        Activator.CreateInstance(asmOleDb.GetType("System.Data.OleDb.OleDbDataAdapter"), objCommand).Fill(ds, "q")
-        Return ds.Tables("q")
-    End Function
 
     Private Shared Function Column(strSQL As String) As String()
         Return Query(strSQL).Rows.Cast(Of DataRow)().Select(Function(dr) dr(0).ToString.Trim).ToArray()
@@ -280,11 +267,11 @@ Public Class FileRecordTests
             ans.Answers.Enqueue(InDir("photo.jpg"))
             OnForm(Of frmNewFile)(ans, Sub(f)
                                            Dim r As ctrFileRecord = Rec(f)
-                                           Press(r.tbAddMultiple, r.tbbAddFiles)
+                                           PressToolbar(r.tbAddMultiple, r.tbbAddFiles)
                                            GetType(ctrFileRecord).GetMethod("lvFiles_DragDrop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(r,
                                                {r.lvFiles, New DragEventArgs(New DataObject(DataFormats.FileDrop, {InDir("notes.txt"), InDir("doc.pdf")}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
                                            r.lvFiles.Items(2).Selected = True
-                                           Press(r.tbAddMultiple, r.tbbRemoveFiles)
+                                           PressToolbar(r.tbAddMultiple, r.tbbRemoveFiles)
                                            Assert.Equal({2, 3, 3, 3}, {r.lvFiles.Items.Count, r.ilSmallIcons.Images.Count, r.ilLargeIcons.Images.Count, r.ilThumbs.Images.Count})
                                            r.miThumbs.PerformClick()
                                            Assert.Same(r.ilThumbs, r.lvFiles.LargeImageList)

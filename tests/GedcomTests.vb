@@ -44,19 +44,12 @@ Public Class GedcomTests
     Private Shared Sub ClickToolbar(frm As frmAlbum, btn As ToolBarButton)
         frm.ActiveControl = frm.dtgTOC
         frm.ActiveControl = frm.tlbActions
-        GetType(System.Windows.Forms.ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.tlbActions, {New ToolBarButtonClickEventArgs(btn)})
+        PressToolbar(frm.tlbActions, btn)
     End Sub
 
     ''' <summary>The first column of each row, joined with "|", through the program's own engine.</summary>
     Private Shared Function Rows(strSQL As String) As String
-        Dim typCommand As Type = GetType(frmAlbum).Assembly.GetType("System.Data.OleDb.OleDbCommand")
-        Dim rdr As Object = Activator.CreateInstance(typCommand, strSQL, cnnFamily).ExecuteReader()
-        Dim lst As New List(Of String)
-        While rdr.Read()
-            lst.Add(CStr(rdr.GetValue(0)))
-        End While
-        rdr.Close()
-        Return String.Join("|", lst)
+        Return String.Join("|", Query(strSQL).Rows.Cast(Of DataRow)().Select(Function(dr) CStr(dr(0))))
     End Function
 #End Region
 

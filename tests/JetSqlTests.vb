@@ -2,10 +2,6 @@
 ''' OleDb types (reached late-bound: System.Data holds the same names).</summary>
 Public Class JetSqlTests
 
-    Private Shared Function NewOleDb(strType As String, ParamArray objArgs As Object()) As Object
-        Return Activator.CreateInstance(GetType(FamiliaBuilder.modGlobs).Assembly.GetType("System.Data.OleDb." & strType), objArgs)
-    End Function
-
     <Fact>
     Public Sub TextIsJoinedComparedAndSortedAsJetDoes()
         NewFamilyFile("jettext")

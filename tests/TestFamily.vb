@@ -27,14 +27,26 @@ Public Module TestFamily
         Return strFile
     End Function
 
-    ''' <summary>Runs SQL on the open family file through the program's OleDb types (the name
-    ''' is System.Data's too, so they are reached late-bound).</summary>
+    ''' <summary>One of the program's own OleDb types (the name is System.Data's too, so they are
+    ''' reached late-bound).</summary>
+    Public Function NewOleDb(strType As String, ParamArray objArgs As Object()) As Object
+        Return Activator.CreateInstance(GetType(FamiliaBuilder.modGlobs).Assembly.GetType("System.Data.OleDb." & strType), objArgs)
+    End Function
+
+    ''' <summary>Runs SQL on the open family file through the program's OleDb types.</summary>
     Public Function Sql(strSQL As String, ParamArray objValues As Object()) As Object
-        Dim cmd As Object = Activator.CreateInstance(GetType(FamiliaBuilder.modGlobs).Assembly.GetType("System.Data.OleDb.OleDbCommand"), strSQL, FamiliaBuilder.modGlobs.cnnFamily)
+        Dim cmd As Object = NewOleDb("OleDbCommand", strSQL, FamiliaBuilder.modGlobs.cnnFamily)
         For Each objValue As Object In objValues
             cmd.Parameters.Add("?", objValue)
         Next
         Return cmd.ExecuteScalar()
+    End Function
+
+    ''' <summary>The rows a query on the open family file gives, through the program's adapter.</summary>
+    Public Function Query(strSQL As String) As DataTable
+        Dim ds As New DataSet
+        NewOleDb("OleDbDataAdapter", NewOleDb("OleDbCommand", strSQL, FamiliaBuilder.modGlobs.cnnFamily)).Fill(ds, "q")
+        Return ds.Tables("q")
     End Function
 
     ''' <summary>Shows the main window as Sub Main does, on the remembered family file, and runs
@@ -66,8 +78,12 @@ Public Module TestFamily
 
     ''' <summary>Clicks the main window's toolbar button with this tag.</summary>
     Public Sub ClickToolbar(frm As FamiliaBuilder.frmAlbum, strTag As String)
-        Dim btn As ToolBarButton = frm.tlbActions.Buttons.Cast(Of ToolBarButton)().First(Function(b) CStr(b.Tag) = strTag)
-        Call GetType(System.Windows.Forms.ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.tlbActions, {New ToolBarButtonClickEventArgs(btn)})
+        PressToolbar(frm.tlbActions, frm.tlbActions.Buttons.Cast(Of ToolBarButton)().First(Function(b) CStr(b.Tag) = strTag))
+    End Sub
+
+    ''' <summary>Clicks a button of a toolbar, as its ButtonClick event reports it.</summary>
+    Public Sub PressToolbar(tlb As System.Windows.Forms.ToolBar, btn As ToolBarButton)
+        Call GetType(System.Windows.Forms.ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tlb, {New ToolBarButtonClickEventArgs(btn)})
     End Sub
 
     ''' <summary>

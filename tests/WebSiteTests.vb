@@ -142,15 +142,6 @@ Public Class WebSiteTests
         Return Path.Combine(strDir, "site")
     End Function
 
-    Private Shared Sub Sql(strSQL As String, ParamArray objValues As Object())
-        ' The program's own OleDbCommand (the stand-in), not System.Data's
-        Dim cmd As Object = Activator.CreateInstance(cnnFamily.GetType().Assembly.GetType("System.Data.OleDb.OleDbCommand"), strSQL, cnnFamily)
-        For Each objValue As Object In objValues
-            cmd.Parameters.Add("@p", objValue)
-        Next
-        cmd.ExecuteNonQuery()
-    End Sub
-
     ''' <summary>Every page of the site, by file name.</summary>
     Private Shared Function ReadSite(strSite As String) As Dictionary(Of String, String)
         Return Directory.GetFiles(strSite, "*.htm*").ToDictionary(Function(f) Path.GetFileName(f), Function(f) File.ReadAllText(f))
