@@ -599,7 +599,7 @@ Partial Public Class frmAlbum
                 Return False
             ElseIf iYorN = MsgBoxResult.Yes Then
                 ' Edits are applied before compacting; answering No discards them.
-                frCurrFile_ApplyClicked()
+                frCurrFile.cmdApply.PerformClick()
             End If
         End If
 

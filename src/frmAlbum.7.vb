@@ -386,12 +386,14 @@ Partial Public Class frmAlbum
                     WrongNameAdapter2.Update(dtWrongNames)
                     dtWrongNames.AcceptChanges()
                     dtAlbum.AcceptChanges()
-                    blnAddingPicture = False
                     If blnFirstOne Then
                         DisplayPicRec(0)
                     Else
+                        ' The grid may already stand on the new row, so the record is shown here.
                         BindingContext.Item(dvAlbum).Position = dvAlbum.Find(ValArray)
+                        DisplayPicRec(BindingContext.Item(dvAlbum).Position)
                     End If
+                    blnAddingPicture = False
 
                     FillThumbGallery()
                 Else

@@ -97,9 +97,6 @@ Public Class frmCategories
         newRow("Category") = strNewCat
         dvCategories.Table.Rows.Add(newRow)
 
-        ' Move to newly added item
-        lbxCategories.SelectedIndex = dvCategories.Count - 1
-
         ' Update the table in memory and also the database
         daCategories.Update(dtCategories)
 
@@ -113,6 +110,8 @@ Public Class frmCategories
         ' as unchanged, so they'll be inserted and included in updates correctly.
         dtCategories.AcceptChanges()
 
+        ' Move to newly added item (after the update, which refreshes the list)
+        lbxCategories.SelectedIndex = dvCategories.Count - 1
 
         ' Enable btns
         cmdRename.Enabled = True

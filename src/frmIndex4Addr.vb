@@ -255,6 +255,8 @@ Friend Class frmIndex4Addr
 		End If
 		
 		FindRecord(strToFind)
+		' The grid takes the focus when it moves; typing goes on in the box.
+		txtName.Focus()
 		blnNowTyping = False
 	End Sub
 	

@@ -43,7 +43,8 @@ Friend Class frmProperties
 
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 		' Hiding rather than closing leaves the form undisposed, so DefInstance hands back this
-		' same instance next time.
+		' same instance next time. A window shown with ShowDialog ends its dialog through DialogResult.
+		If Me.Modal Then Me.DialogResult = DialogResult.OK
 		Me.Hide()
 	End Sub
 End Class

@@ -53,9 +53,11 @@ Partial Friend Class frmSiteWizard
 		cmdEdit.Enabled = True
 		cmdDelete.Enabled = True
 		dtgTreeHeads.Enabled = True
-		' RejectChanges drops an unsaved added row or undoes edits, so the saved position is
-		' restored only afterwards.
-		dtTreeHeads.RejectChanges()
+		' RejectChanges drops the unsaved added row, CancelEdit undoes the edit in hand, so the
+		' saved position is restored only afterwards.
+		With dvTreeHeads.Item(BindingContext.Item(dvTreeHeads).Position)
+			If blnAddingTree Then .Row.RejectChanges() Else .CancelEdit()
+		End With
 		BindingContext.Item(dvTreeHeads).Position = intSavedTreeHeadBookmark
 		blnAddingTree = False
 	End Sub

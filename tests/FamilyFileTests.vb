@@ -50,12 +50,15 @@ Public Class FamilyFileTests
                                                  For Each strName As String In {"txtFilename", "txtGEDCOMFilename", "txtDateImported", "txtIndiCount", "txtPicCount"}
                                                      lstShown.Add(dlg.Controls.Find(strName, True)(0).Text)
                                                  Next
-                                                 dlg.Close()
+                                                 CType(dlg.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                                 ' A dialog that OK leaves open is ended, so that the test goes on to fail.
+                                                 lstShown.Add(dlg.DialogResult.ToString)
+                                                 If dlg.DialogResult = DialogResult.None Then dlg.DialogResult = DialogResult.Cancel
                                                  Return True
                                              End Function
                                 frm.mnuProperties_Click(Nothing, Nothing)
                             End Sub)
-        Assert.Equal({strFile, "cats.ged", CStr(#12/14/2026 10:30:00 PM#), "0", "0"}, lstShown)
+        Assert.Equal({strFile, "cats.ged", CStr(#12/14/2026 10:30:00 PM#), "0", "0", "OK"}, lstShown)
         Assert.True(modGlobs.OpenDB(strCopy))
         Assert.Equal("cats.ged", Sql("SELECT Trim(GEDCOMFile) FROM GenInfo"))
         modGlobs.cnnFamily.Close()

@@ -101,6 +101,19 @@ Public Class FileRecordTests
         r.txtName.Text = strName
     End Sub
 
+    ''' <summary>Types text as the keyboard does, each key into the box that has the focus.</summary>
+    Private Shared Sub TypeKeys(ctl As Control, strText As String)
+        For Each chrKey As Char In strText
+            Dim txtFocused As TextBoxBase = TryCast(FocusedIn(ctl), TextBoxBase)
+            If txtFocused IsNot Nothing AndAlso Not txtFocused.ReadOnly Then txtFocused.SelectedText = chrKey
+        Next
+    End Sub
+
+    Private Shared Function FocusedIn(ctl As Control) As Control
+        If ctl.Focused Then Return ctl
+        Return ctl.Controls.Cast(Of Control)().Select(AddressOf FocusedIn).FirstOrDefault(Function(c) c IsNot Nothing)
+    End Function
+
     ''' <summary>Answers the next input boxes with the given texts.</summary>
     Private Sub AnswerInputs(ans As DialogAnswerer, ParamArray strTexts As String())
         Dim quTexts As New Queue(Of String)(strTexts)
@@ -310,24 +323,36 @@ Public Class FileRecordTests
             Assert.Equal({"Picnic", "Picnic"}, {rCur.txtTitle.Text, Column("SELECT Title FROM AlbumTOC")(0)})
             Assert.Equal({"Smith,  John", "Aunt Clara"}, Column("SELECT Name FROM Pic2Person ORDER BY NameNo"))
             Assert.False(rCur.InputEnabled)
+            ' Exit with an edit in hand: Yes stores it.
+            frm.mnuEditPicRec.PerformClick()
+            rCur.txtTitle.Text = "Sunset"
+            ans.Answers.Enqueue("Yes")
+            frm.mnuExit.PerformClick()
+            Assert.True(modGlobs.OpenDB(modGlobs.strFamFilePathName))
+            Assert.Equal({"Sunset"}, Column("SELECT Title FROM AlbumTOC"))
+            modGlobs.cnnFamily.Close()
         End Using
     End Sub
 
     <Fact>
     Public Sub DeletingARecordAsksFirst()
         Using frm As frmAlbum = Album("Delete"), ans As New DialogAnswerer()
+            AddFile(frm, InDir("photo.jpg"), Sub(r) r.txtTitle.Text = "Cat", ans)
+            ' The record added is the one shown, and the one deleted.
             AddFile(frm, InDir("photo.jpg"), Sub(r)
+                                                  r.txtTitle.Text = "Bird"
                                                   PickPerson(r, ans, "Smith,  John")
                                                   r.cmdOKName.PerformClick()
                                               End Sub, ans)
+            Assert.Equal("Bird", Rec(frm).txtTitle.Text)
             ans.Answers.Enqueue("No")
             ans.Answers.Enqueue("Yes")
             frm.mnuDelPicRec.PerformClick()
-            Assert.Single(Query("SELECT * FROM AlbumTOC").Rows)
+            Assert.Equal(2, Query("SELECT * FROM AlbumTOC").Rows.Count)
             frm.mnuDelPicRec.PerformClick()
-            Assert.Empty(Query("SELECT * FROM AlbumTOC").Rows)
+            Assert.Equal({"Cat"}, Column("SELECT Title FROM AlbumTOC"))
             Assert.Empty(Query("SELECT * FROM Pic2Person").Rows)
-            Assert.Equal(0, frm.dvAlbum.Count)
+            Assert.Equal(1, frm.dvAlbum.Count)
         End Using
     End Sub
 
@@ -376,16 +401,21 @@ Public Class FileRecordTests
     <Fact>
     Public Sub CategoriesAreMadeRenamedAndDeletedOnlyWhenUnused()
         Using frm As frmAlbum = Album("Categories"), ans As New DialogAnswerer()
-            AnswerInputs(ans, "Portraits", "portraits", "Weddings", "Holidays")
+            AnswerInputs(ans, "Portraits", "portraits", "Weddings", "Holidays", "Trips")
+            ans.Answers.Enqueue("OK")
+            ans.Answers.Enqueue("Yes")
+            ' A new category can be renamed or deleted at once.
             OnForm(Of frmCategories)(ans, Sub(f)
                                               f.cmdNew.PerformClick()
                                               f.cmdNew.PerformClick()
                                               f.cmdNew.PerformClick()
-                                              f.lbxCategories.SelectedIndex = 1
                                               f.cmdRename.PerformClick()
+                                              f.cmdNew.PerformClick()
+                                              f.cmdDelete.PerformClick()
                                               f.Close()
                                           End Sub)
             frm.mnuCategories.PerformClick()
+            Assert.Equal({"Holidays", "Portraits"}, Column("SELECT Category FROM Categories ORDER BY Category"))
             AddFile(frm, InDir("photo.jpg"), Sub(r) r.cboCategories.SelectedIndex = 1, ans)
             ans.Answers.Enqueue("OK")
             ans.Answers.Enqueue("Yes")
@@ -398,7 +428,7 @@ Public Class FileRecordTests
                                           End Sub)
             frm.mnuCategories.PerformClick()
             Assert.Equal("This category is already defined!", ans.Messages(0))
-            Assert.Contains("You cannot delete this category", ans.Messages(1))
+            Assert.Contains("You cannot delete this category", ans.Messages(2))
             Assert.Equal({"Portraits"}, Column("SELECT Category FROM Categories"))
             Assert.Equal({"Portraits"}, Column("SELECT Category FROM AlbumTOC INNER JOIN Categories ON AlbumTOC.CategoryId = Categories.DbId"))
         End Using
@@ -455,6 +485,32 @@ Public Class FileRecordTests
         Assert.Equal(New Size(80, 40), MakeThumb(New Bitmap(400, 200)).Size)
         Assert.Equal(New Size(40, 80), MakeThumb(New Bitmap(200, 400)).Size)
         Assert.Equal(New Size(50, 40), MakeThumb(New Bitmap(50, 40)).Size)
+    End Sub
+
+    <Fact>
+    Public Sub TypingInTheIndexesKeepsTheTextAndSelectsTheFirstMatch()
+        Using frm As frmAlbum = Album("Typing"), ans As New DialogAnswerer()
+            Dim strKept As String = Nothing
+            OnForm(Of frmIndex4Addr)(ans, Sub(f)
+                                              f.txtName.Focus()
+                                              TypeKeys(f, "Smith, P")
+                                              strKept = f.txtName.Text & "|" & dtIndex.Rows(f.BindingContext(dtIndex).Position)("FullName")
+                                              f.Close()
+                                          End Sub)
+            frm.mnuIndex.PerformClick()
+            AddFile(frm, InDir("photo.jpg"), Sub(r)
+                                                  OnForm(Of frmPeople)(ans, Sub(f)
+                                                                                f.txtName.Focus()
+                                                                                TypeKeys(f, "Smith, P")
+                                                                                f.cmdOK.PerformClick()
+                                                                            End Sub)
+                                                  r.tabPicRec.SelectedTab = r._tabPicRec_TabPage1
+                                                  r.cmdShowIndex.PerformClick()
+                                                  r.cmdOKName.PerformClick()
+                                              End Sub, ans)
+            Assert.Equal("Smith, P|Smith,  Peter", strKept)
+            Assert.Equal({"Smith,  Peter"}, Column("SELECT Name FROM Pic2Person"))
+        End Using
     End Sub
 
     <Fact>

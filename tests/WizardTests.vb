@@ -250,6 +250,42 @@ Public Class WizardTests
     End Sub
 
     <Fact>
+    Public Sub CancelDropsOnlyTheTreeBeingAddedOrTheEditInHand()
+        Dim frmS As frmSetups = SetupsWithPeople("cancel")
+        strWizardCaller = "Edit"
+        Dim wiz As New frmSiteWizard
+        wiz.Show(frmS)
+        Using ans As New DialogAnswerer()
+            Dim quNames As New Queue(Of String)({"Brown", "Smith, J", "Smith, P"})
+            ans.OnForm = Function(frm)
+                             CType(frm, frmPeople).txtName.Text = quNames.Dequeue()
+                             CType(frm, frmPeople).cmdOK.PerformClick()
+                             ' Not kept as answered: the index is shown again before the answerer looks.
+                             Return False
+                         End Function
+            wiz.cmdNav(4).PerformClick()
+            wiz.cmdNav(4).PerformClick()
+            wiz.tabDisplayOptions.SelectedIndex = 2
+            wiz.cmdEdit.PerformClick()
+            wiz.cmdIndex.PerformClick()
+            wiz.cmdApply.PerformClick()
+            wiz.cmdAdd.PerformClick()
+            wiz.cmdIndex.PerformClick()
+            wiz.cmdApply.PerformClick()
+            wiz.cmdAdd.PerformClick()
+            wiz.cmdCancel.PerformClick()
+            wiz.cmdEdit.PerformClick()
+            wiz.cmdIndex.PerformClick()
+            wiz.cmdCancel.PerformClick()
+            wiz.cmdNav(2).PerformClick()
+            Assert.Empty(ans.Messages)
+        End Using
+        Assert.Equal({"Brown,  Mary", "Smith,  John"}, Query("SELECT TreeHeadName FROM TreeHeads ORDER BY TreeNumber").Rows.Cast(Of DataRow)().Select(Function(dr) dr(0).ToString.Trim()))
+        wiz.Close()
+        frmS.Close()
+    End Sub
+
+    <Fact>
     Public Sub EveryLanguageHasTheCaptionsOfEnglish()
         Using wiz As New frmSiteWizard
             wiz.LoadLanguage("en")
