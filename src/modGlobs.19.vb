@@ -111,6 +111,8 @@ Partial Module modGlobs
             ' descent until the first row without one.
             dtAllIndis = ReadSetupRows("SELECT Indi2Page.*, TreeHeads.TreeHeadName, TreeHeads.IconNo FROM Indi2Page " & _
                 "LEFT JOIN TreeHeads ON Indi2Page.TreeNumber = TreeHeads.TreeNumber ORDER BY Indi2Page.AncestorChain DESC")
+            ShowBuildStep("Writing the index of names", "")
+            BuildIndexOfNames(strExportDir, dtAllIndis)
             If drvWebSiteInfo("PersPages") = CheckState.Checked Then
                 For Each drRow In dtAllIndis.DefaultView.ToTable(True, "IndiId").Rows
                     ShowBuildStep("Writing personal page of:", dtAllIndis.Select("IndiId = " & drRow("IndiId"))(0)("Name"))
@@ -128,6 +130,58 @@ Partial Module modGlobs
             frmProgressInst.Close()
             drvWebSiteInfo = drvCaller
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Writes the index of names: one entry per person placed in the trees (the Indi2Page rows of
+    ''' this build), sorted by Name4Index, with links to each of the person's places. With
+    ''' IndexByFirstLetters a page for each first letter, each headed by links to all of them. The
+    ''' first page is IndexOfNames.html either way: topright.html links to it.
+    ''' </summary>
+    Private Sub BuildIndexOfNames(ByVal strExportDir As String, ByVal dtAllIndis As DataTable)
+        Dim lstLetters As New List(Of String)
+        Dim lstRows As New List(Of String)
+        Dim strName, strLetter, strLetterLinks, strPages() As String
+        Dim intIndiId As Integer = -1
+        Dim i As Integer
+        Dim swIndex As IO.StreamWriter
+
+        ' A person's rows sort together; the first of them gives the entry.
+        For Each drvPlace As DataRowView In New DataView(dtAllIndis, "", "Name4Index, IndiId", DataViewRowState.CurrentRows)
+            If drvPlace("IndiId") = intIndiId Then Continue For
+            intIndiId = drvPlace("IndiId")
+            strName = Trim(drvPlace("Name4Index"))
+            strLetter = IIf(drvWebSiteInfo("IndexByFirstLetters"), UCase(Left(strName, 1)), "")
+            i = lstLetters.IndexOf(strLetter)
+            If i < 0 Then
+                lstLetters.Add(strLetter)
+                lstRows.Add("")
+                i = lstLetters.Count - 1
+            End If
+            lstRows(i) = lstRows(i) & "<TR><TD>" & strName & "</TD><TD>" & drvPlace("AfterName") & "</TD><TD>" _
+                & Links2FamPages(dtAllIndis, intIndiId) & "</TD></TR>" & vbCrLf
+        Next
+        If lstLetters.Count = 0 Then
+            lstLetters.Add("")
+            lstRows.Add("")
+        End If
+
+        ReDim strPages(lstLetters.Count - 1)
+        strLetterLinks = ""
+        For i = 0 To lstLetters.Count - 1
+            strPages(i) = "IndexOfNames" & IIf(i = 0, "", "_" & (i + 1)) & ".html"
+            If lstLetters.Count > 1 Then strLetterLinks = strLetterLinks & "<A HREF=""" & strPages(i) & """>" & lstLetters(i) & "</A> "
+        Next
+        For i = 0 To lstLetters.Count - 1
+            swIndex = New IO.StreamWriter(strExportDir & "\" & strPages(i))
+            swIndex.WriteLine("<HTML>" & vbCrLf & "<HEAD>" & vbCrLf & "<META HTTP-EQUIV=""Content-Type"" CONTENT=""text/html; charset=utf-8"">")
+            swIndex.WriteLine("<TITLE>" & dicCaptions("INDEXOFNAMES") & "</TITLE>" & vbCrLf & "</HEAD>" & vbCrLf & "<BODY>")
+            swIndex.WriteLine("<FONT FACE=""" & Trim(drvWebSiteInfo("FontFamily")) & """>" & vbCrLf & "<H3>" & Trim(dicCaptions("INDEXOFNAMES") & " " & lstLetters(i)) & "</H3>")
+            swIndex.WriteLine("<P>" & strLetterLinks & "</P>" & vbCrLf & "<TABLE CELLPADDING=""3"" CELLSPACING=""0"">")
+            swIndex.Write(lstRows(i))
+            swIndex.WriteLine("</TABLE>" & vbCrLf & "</FONT>" & vbCrLf & "</BODY>" & vbCrLf & "</HTML>")
+            swIndex.Close()
+        Next
     End Sub
 
     Private Sub ShowBuildStep(ByVal strStep As String, ByVal strName As String)

@@ -183,6 +183,24 @@ Public Class WebSiteTests
     End Sub
 
     <Fact>
+    Public Sub TheIndexOfNamesListsThePeopleOfTheTreesByFirstLetterOrOnOnePage()
+        Dim strSite As String = NewSite("websiteindex", 1, "Outline")
+        Sql("INSERT INTO HiddenIndis (PrimInd, SetupId, IndiId, WithOffspring) SELECT '6_2', SetupId, 6, False FROM WebSiteInfo WHERE SetupName = 'Site'")
+        Build()
+        Dim dicPages As Dictionary(Of String, String) = ReadSite(strSite)
+        Assert.Contains("<A HREF=""IndexOfNames.html"" TARGET=""frmCenter"" TITLE=""Index of names"">Index</A>", dicPages("topright.html"))
+        Dim strNames = Function(strPage As String) String.Join("|", Regex.Matches(dicPages(strPage), "<TR><TD>([^<]*)</TD>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value))
+        Assert.Equal({"Brown, Ann", "Jones, Mary", "Smith, John|Smith, Paul|Smith, Peter|Smith, Tom"}, {strNames("IndexOfNames.html"), strNames("IndexOfNames_2.html"), strNames("IndexOfNames_3.html")})
+        Assert.Contains("<A HREF=""IndexOfNames.html"">B</A> <A HREF=""IndexOfNames_2.html"">J</A> <A HREF=""IndexOfNames_3.html"">S</A>", dicPages("IndexOfNames_2.html"))
+        Assert.Matches("Smith, John</TD><TD>[^<]*1850.*Outline_2_1.html#1_I", dicPages("IndexOfNames_3.html"))
+        Sql("UPDATE WebSiteInfo SET IndexByFirstLetters = False")
+        Build()
+        dicPages = ReadSite(strSite)
+        Assert.Equal("Brown, Ann|Jones, Mary|Smith, John|Smith, Paul|Smith, Peter|Smith, Tom", strNames("IndexOfNames.html"))
+        Assert.False(dicPages.ContainsKey("IndexOfNames_2.html"))
+    End Sub
+
+    <Fact>
     Public Sub CancelStopsTheBuildBeforeItsIndex()
         Dim strSite As String = NewSite("websitecancel", 1, "Outline")
         Using tmrCancel As New Timer With {.Interval = 1}
