@@ -224,10 +224,11 @@ Friend Class frmIndex4Addr
 		'code called by the event procs of each of the three different navigating mechanisms (datagrid,
 		'findrecord and navigation button clicks - cmdNext_Click, cmdPrevious_Click events)
 		
-		If blnNowTyping Or blnIndexLoadInProgress Then Exit Sub
+		If blnIndexLoadInProgress Then Exit Sub
       
 		'get drifference w.r.t first row in MainIndex - since that referd to by the dtgNames datagrid
 		drIndex = dtIndex.Rows(CType(sender, BindingManagerBase).Position)
+		If blnNowTyping Then Exit Sub
 		' The flag makes txtName_TextChanged ignore this assignment, so showing the selected name
 		' does not search again.
 		blnRowSelected = True
@@ -312,7 +313,7 @@ Friend Class frmIndex4Addr
 			blnFindInProgress = True
 			' The leading "%" matches the text anywhere in the name, while typing matches only
 			' from the start.
-			If FindRecord("%" & strToFind) Then
+			If FindRecord("%" & Replace(strToFind, "'", "''")) Then
 				cmdPrevious.Enabled = False
 				' Next is enabled only when more matches follow the first, so cmdNext_Click never
 				' steps past UBound(lngMatches).

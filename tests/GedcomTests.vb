@@ -138,8 +138,9 @@ Public Class GedcomTests
     <Fact>
     Public Sub IndexFindsNamesAndContactInfoKeepsWebAddresses()
         Using frm As frmAlbum = NewAlbum("index")
-            Import(frm, GedFile("smiths.ged", strSmiths))
+            Import(frm, GedFile("smiths.ged", strSmiths.Take(strSmiths.Length - 1).Concat({"0 @I4@ INDI", "1 NAME Sean /O'Neill/", "0 TRLR"}).ToArray()))
             Dim lstSeen As New List(Of String)
+            Dim quFinds As New Queue(Of String)({"Smith", "O'Brien", "O'Neill"})
             Using ans As New DialogAnswerer()
                 ans.OnForm = Function(f)
                                  If TypeOf f Is frmIndex4Addr Then
@@ -152,25 +153,29 @@ Public Class GedcomTests
                                      dlg.txtURL.Text = "www.cats.example/paul"
                                      dlg.cmdOK.PerformClick()
                                  Else  ' Find's InputBox
-                                     f.Controls.OfType(Of TextBox)().First().Text = "Smith"
+                                     f.Controls.OfType(Of TextBox)().First().Text = quFinds.Dequeue()
                                      f.AcceptButton.PerformClick()
                                  End If
                                  Return True
                              End Function
                 ClickToolbar(frm, frm.tbbIndex)
+                Assert.Equal({"Sorry, couldn't find a match"}, ans.Messages)
             End Using
-            Assert.Equal({"Smith,  Paul", "Smith,  John", "Smith,  Paul", "Smith,  John", "  ", "paul@cats.example paul@home.example www.cats.example/paul"}, lstSeen)
-            Assert.Equal("3 paul@cats.example paul@farm.example www.cats.example/paul", Rows("SELECT Id & ' ' & Email1 & ' ' & Email2 & ' ' & WebPage FROM WebAddr"))
+            Assert.Equal({"Smith,  Paul", "  ", "Jones,  Mary", "  ", "Smith,  John", "Smith,  Paul", "Smith,  John", "paul@cats.example paul@home.example www.cats.example/paul", "O'Neill,  Sean"}, lstSeen)
+            Assert.Equal("2 paul@cats.example paul@home.example www.cats.example/paul|3 paul@cats.example paul@farm.example www.cats.example/paul", Rows("SELECT Id & ' ' & Email1 & ' ' & Email2 & ' ' & WebPage FROM WebAddr ORDER BY Id"))
         End Using
     End Sub
 
-    ''' <summary>Type-ahead, Find, Next and Previous (the name at the index's position after each),
-    ''' then Contact Info twice for the last one found, and Close.</summary>
+    ''' <summary>Type-ahead and Contact Info for two people, Find, Next and Previous (the name at the
+    ''' index's position after each), Contact Info again for the first, Find of names with an apostrophe, and Close.</summary>
     Private Shared Sub IndexSteps(frm As frmIndex4Addr, lstSeen As List(Of String))
         Dim fnCurrent As Func(Of String) = Function() CStr(dtIndex.Rows(frm.BindingContext(dtIndex).Position)("FullName"))
         Try
-            frm.txtName.Text = "Smith, P"
-            lstSeen.Add(fnCurrent())
+            For Each strTyped As String In {"Smith, P", "Jones"}
+                frm.txtName.Text = strTyped
+                lstSeen.Add(fnCurrent())
+                frm.cmdContactInfo.PerformClick()
+            Next
             frm.cmdFind.PerformClick()
             lstSeen.Add(fnCurrent())
             frm.cmdNext.PerformClick()
@@ -179,7 +184,9 @@ Public Class GedcomTests
             lstSeen.Add(fnCurrent())
             frm.cmdNext.PerformClick()
             frm.cmdContactInfo.PerformClick()
-            frm.cmdContactInfo.PerformClick()
+            frm.cmdFind.PerformClick()
+            frm.cmdFind.PerformClick()
+            lstSeen.Add(fnCurrent())
         Finally
             frm.cmdClose.PerformClick()
         End Try
