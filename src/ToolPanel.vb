@@ -66,7 +66,7 @@ Public Class ToolPanel
     Private Sub setAreas()
         ' Recomputed on each use because docking changes Width and Height after construction.
         _caption = New Rectangle(0, 0, Me.Width, captionHeight)
-        _client = New Rectangle(0, Me.Top + captionHeight, Me.Width, Me.Height - captionHeight)
+        _client = New Rectangle(0, captionHeight, Me.Width, Me.Height - captionHeight)
     End Sub
     Public Sub Maximize()
         Me._State = stateInfo.Maximized
@@ -108,6 +108,7 @@ Public Class ToolPanel
         Dim borderPen As Object = New Pen(Color.White, 1)
         Dim insideBorderPen As Object = New Pen(Color.LightGray, 1)
         If _Click = stateClick.Clicked Then
+            captionBrush.Dispose()
             captionBrush = New SolidBrush(System.Drawing.ColorTranslator.FromHtml("#D8EDEB"))
         End If
 
@@ -116,7 +117,9 @@ Public Class ToolPanel
         g.FillRectangle(captionBrush, captionArea)
         g.DrawRectangle(borderPen, captionArea)
         g.DrawLine(insideBorderPen, New Point(captionArea.X + captionArea.Width - 1, captionArea.Y), New Point(captionArea.X + captionArea.Width - 1, captionArea.Y + captionArea.Height))
-        g.DrawLine(New Pen(Color.Black, 2), New Point(captionArea.X, captionArea.Y + captionArea.Height), New Point(captionArea.Width, captionArea.Y + captionArea.Height))
+        Dim bottomPen As New Pen(Color.Black, 2)
+        g.DrawLine(bottomPen, New Point(captionArea.X, captionArea.Y + captionArea.Height), New Point(captionArea.Width, captionArea.Y + captionArea.Height))
+        bottomPen.Dispose()
 
 
         Dim captionFontMeasure As System.Drawing.SizeF
@@ -125,6 +128,10 @@ Public Class ToolPanel
         ' 6.5 = 3.5, which converts to 4.
         Dim [sTop] As Integer = (captionHeight / 2) - (captionFontMeasure.Height / 2)
         g.DrawString(Me.Title, captionFont, Brushes.Black, Me.Left + 5, [sTop])
+        captionFont.Dispose()
+        captionBrush.Dispose()
+        CType(borderPen, Pen).Dispose()
+        CType(insideBorderPen, Pen).Dispose()
     End Sub
 
     Private Sub InitializeComponent()
