@@ -136,7 +136,7 @@ Public Class Initalize
         For Each temp In arr.ToArray()
             Me.Controls.Add(temp)
         Next
-        Console.WriteLine("Panels: " & CStr(arr.Count + 1))
+        Console.WriteLine("Panels: " & CStr(arr.Count))
         add = panel
     End Function
 
