@@ -211,7 +211,7 @@ Public Class clsImageProc
         For i = 0 To bmpdataIn.Stride * bmpdataIn.Height
             ' The new value is 255 times the share of triples at or below the old value; with 1000
             ' triples and 400 at or below 100, a byte of 100 becomes 102.
-            intTempVal = CInt(255 * aintHistogram(CInt(bytImage(i))) / intPixelNum)
+            intTempVal = CInt(255.0 * aintHistogram(CInt(bytImage(i))) / intPixelNum)
             itob(intTempVal)
             bytImage(i) = CByte(intTempVal)
         Next
