@@ -182,10 +182,11 @@ Public Class clsIndiInfo
                 cmdFAMC = New OleDbCommand(strSelectIndiInfo, cnnFamily)
                 cmdFAMC.Parameters.Add("@ChildId", intIndiId)
                 rdrFAMC = cmdFAMC.ExecuteReader
+                Try
                 ' Only the first Fam2Child row for the child is used; with no ORDER BY, which
                 ' family that is depends on the database.
                 If rdrFAMC.Read Then
-                    intFAMC = rdrFAMC.GetString(rdrFAMC.GetOrdinal("RecId"))
+                    intFAMC = CInt(rdrFAMC("RecId"))
                     strFRel = Trim(rdrFAMC.GetString(rdrFAMC.GetOrdinal("FRel")))
                     strMRel = Trim(rdrFAMC.GetString(rdrFAMC.GetOrdinal("MRel")))
 
@@ -208,9 +209,11 @@ Public Class clsIndiInfo
                                                              "IndiEvents"))
                     End If
                 End If
+                Finally
                 ' The reader must be closed before the next item's ExecuteReader, since an
                 ' OleDbConnection allows only one open DataReader at a time.
                 rdrFAMC.Close()
+                End Try
             End If
         Next
     End Sub
@@ -482,6 +485,7 @@ Public Class clsIndiInfo
                     Dim srTemplate As New StreamReader( _
                                     strHtmlDir & "\piclisttop.html")
                     Dim swNewPage As New StreamWriter(strPicList, False)
+                    Try
 
                     line = srTemplate.ReadLine
                     While Not line Is Nothing
@@ -597,7 +601,7 @@ Public Class clsIndiInfo
                                         & "category" _
                                         & "=" _
                                         & """" _
-                                        & strCategory _
+                                        & Replace(strCategory, """", "&quot;") _
                                         & """" _
                                         & " " _
                                         & "filetype" _
@@ -609,19 +613,19 @@ Public Class clsIndiInfo
                                         & "date" _
                                         & "=" _
                                         & """" _
-                                        & Trim(drAlbum.Item("EncodPicDate")) _
+                                        & drAlbum.Item("EncodPicDate").ToString.Trim _
                                         & """" _
                                         & " " _
                                         & "location" _
                                         & "=" _
                                         & """" _
-                                        & strPlace _
+                                        & Replace(strPlace, """", "&quot;") _
                                         & """" _
                                         & " " _
                                         & "filetitle" _
                                         & "=" _
                                         & """" _
-                                        & strTitle _
+                                        & Replace(strTitle, """", "&quot;") _
                                         & """" _
                                         & ">" & vbCrLf _
                                         & vbTab & "<TD>" & vbCrLf _
@@ -677,7 +681,10 @@ Public Class clsIndiInfo
                                 & "</HTML>"
                     swNewPage.Write(line)
 
+                    Finally
+                    srTemplate.Close()
                     swNewPage.Close()
+                    End Try
                 End If
 
                 ' This link is returned for two or more files whether or not the page was written
@@ -712,6 +719,7 @@ Public Class clsIndiInfo
         cmdWebInfo = New OleDbCommand(strSelectWebAddr, cnnFamily)
         cmdWebInfo.Parameters.Add("@IndiId", intId)
         rdrWebInfo = cmdWebInfo.ExecuteReader
+        Try
         With rdrWebInfo
             If Not .HasRows Then
                 .Close()
@@ -720,11 +728,11 @@ Public Class clsIndiInfo
 
             .Read()
 
-            strEmail1 = Trim(.Item("Email1"))
+            strEmail1 = Trim(.Item("Email1").ToString)
 
-            strEmail2 = Trim(.Item("Email2"))
+            strEmail2 = Trim(.Item("Email2").ToString)
 
-            strWebPage = Trim(.Item("WebPage"))
+            strWebPage = Trim(.Item("WebPage").ToString)
 
             ' With two addresses the anchors get IDs ending in _1 and _2; with one, the plain
             ' person Id. The same suffix goes to MailtoLink4Indi so each generated link matches
@@ -788,6 +796,9 @@ Public Class clsIndiInfo
 
             Return strFullLink
         End With
+        Finally
+            rdrWebInfo.Close()
+        End Try
     End Function
 
     ''' <summary>
@@ -832,9 +843,10 @@ Public Class clsIndiInfo
 
         'Find the last dot (dots in domain name) 
         intPosDot = InStrRev(strAddress, ".")
+        If intPosDot <= intPosAt Then intPosDot = Len(strAddress) + 1
 
         'Get part 1
-        strPart1 = Left(strAddress, intPosAt - 1)
+        strPart1 = Left(strAddress, Math.Max(intPosAt - 1, 0))
 
         'Get part 2
         strPart2 = Mid(strAddress, intPosAt + 1, intPosDot - intPosAt - 1)
