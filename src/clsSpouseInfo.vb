@@ -124,7 +124,7 @@ Public Class clsSpouseInfo
                         If strAfterName <> "" Then
                             strAfterName = strAfterName & " "
                         End If
-                        strAfterName = strAfterName & " " & strNewText
+                        strAfterName = strAfterName & strNewText
 
                     End If
                     'Write results into dictionary
