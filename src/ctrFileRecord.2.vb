@@ -86,6 +86,7 @@ Partial Public Class ctrFileRecord
                 Me.cmdEditName.Enabled = False
                 Me.cmdRemove.Enabled = False
                 Me.cmdPictureTools.Enabled = False
+                Me.cmdMark.Enabled = False
                 Me.lblNameHint.Text = ""
 
                 Me.dcbPlace.BackColor = SystemColors.Control
