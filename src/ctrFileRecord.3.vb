@@ -392,6 +392,7 @@ Partial Public Class ctrFileRecord
             bluPen = New Pen(Color.Blue, 2)
             bluPen.DashStyle = DashStyle.Dash
             e.Graphics.DrawRectangle(bluPen, recPointer)
+            bluPen.Dispose()
          Else
             e.Graphics.DrawImage(imgPointer, recPointer)
          End If
@@ -646,6 +647,7 @@ Partial Public Class ctrFileRecord
                   'reads the images into a bytearray so they can be stored in the database.
                   Dim bytArray(CInt(fleReader.Length - 1)) As Byte    ' dimension array
                   fleReader.Read(bytArray, 0, (CInt(fleReader.Length)))
+                  fleReader.Close()
 
                   .Item("Thumb") = bytArray
 
@@ -658,6 +660,7 @@ Partial Public Class ctrFileRecord
                   'reads the images into a bytearray so they can be stored in the database.
                   Dim bytArray(CInt(fleReader.Length - 1)) As Byte
                   fleReader.Read(bytArray, 0, (CInt(fleReader.Length)))
+                  fleReader.Close()
 
                   .Item("Thumb") = bytArray
 
@@ -670,6 +673,7 @@ Partial Public Class ctrFileRecord
                   'reads the images into a bytearray so they can be stored in the database.
                   Dim bytArray(CInt(fleReader.Length - 1)) As Byte
                   fleReader.Read(bytArray, 0, (CInt(fleReader.Length)))
+                  fleReader.Close()
 
                   .Item("Thumb") = bytArray
 
@@ -770,7 +774,7 @@ Partial Public Class ctrFileRecord
 
       ' Switching back to the row that was picked at the beginning.
       If intCurPicIndex > -1 Then
-         lvPersons.Items(intCurPicIndex).Selected = (intCurPicIndex <> 0)
+         lvPersons.Items(intCurPicIndex).Selected = True
       End If
 
    End Sub
