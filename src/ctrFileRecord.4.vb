@@ -79,6 +79,7 @@ Partial Public Class ctrFileRecord
         Dim frm As New frmWebBrowser()
         frm.webWindow.Navigate(Me.strLocalFilename)
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -92,7 +93,7 @@ Partial Public Class ctrFileRecord
         End If
         Dim fsSaveFamPix As New FileStream(Environ("TEMP") & "\FamBuilderFile_" & _
                                            drAlbum("PicId").ToString.Trim & "." & _
-                                           drAlbum("PicType").ToString.Trim, FileMode.OpenOrCreate)
+                                           drAlbum("PicType").ToString.Trim, FileMode.Create)
         Dim bytData As Byte()
         Dim brWriter As System.IO.BinaryWriter
         brWriter = New System.IO.BinaryWriter(fsSaveFamPix)
@@ -291,6 +292,7 @@ Partial Public Class ctrFileRecord
         Dim frm As New frmWebBrowser()
         frm.webWindow.Navigate(Me.strLocalFilename)
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -464,7 +466,11 @@ Partial Public Class ctrFileRecord
         Catch oEx As OutOfMemoryException
             g.DrawIcon(newIconLarge, 32, 32)
         End Try
-        g.DrawRectangle(New Pen(Color.LightGray), 0, 0, MAXTHUMBSIZE - 1, MAXTHUMBSIZE - 1)
+        If img IsNot Nothing Then img.Dispose()
+        Using penBorder As New Pen(Color.LightGray)
+            g.DrawRectangle(penBorder, 0, 0, MAXTHUMBSIZE - 1, MAXTHUMBSIZE - 1)
+        End Using
+        g.Dispose()
 
         ilThumbs.Images.Add(imgThumb)
 
