@@ -174,12 +174,9 @@ RepeatMsg:
         strID = InputBox("Enter an ID and click OK:", "Search by picture ID", "")
         'RecNum is the index in the table and the index is on PicId
         If strID = "" Then Exit Sub 'if the InputBox is cancelled or null is typed, exit the Sub
-        ' IsNumeric also accepts decimals and exponents. CInt rounds to the nearest even number,
-        ' so "2.5" searches for 2 and "3.5" for 4, and a value beyond Integer range makes CInt
-        ' throw.
-        If IsNumeric(strID) Then
-            RecNum = CInt(strID)
-        Else
+        ' Only whole numbers within Integer range are accepted. Decimals, exponents and
+        ' out-of-range values go to the retry prompt.
+        If Not Integer.TryParse(strID, RecNum) Then
             Select Case MsgBox("Please enter an integer number.", MsgBoxStyle.RetryCancel Or MsgBoxStyle.Critical, "Illegal picture ID")
                 Case MsgBoxResult.Cancel
                     Exit Sub
@@ -515,7 +512,7 @@ RepeatMsg:
         intSelRec = Int(y / 90) * intThumbsInRow + Int(x / 90)
         ' Clicks in the empty strip right of the last column are ignored. Without this, x=400 with
         ' 4 per row would give column 4 and select the first thumbnail of the next row.
-        If x > 90 * intThumbsInRow Then  'the click is to the right of the last image in the row
+        If x >= 90 * intThumbsInRow OrElse intSelRec >= dvAlbum.Count Then  'the click is to the right of the last image in the row or below the last image
             Exit Sub
         End If
         intThumbIndex = intSelRec
