@@ -189,8 +189,11 @@ Partial Public Class frmAlbum
             strFamFilePathName = strFamFilePathName & " " & args(lngIndex)
         Next lngIndex
 
+        Dim blnArgsBuilt As Boolean = (Err.Number = 0)
+        On Error GoTo 0
+
         ' Runs only when a path was given on the command line and building it raised no error.
-        If Err.Number = 0 And Not strFamFilePathName = "" Then
+        If blnArgsBuilt And Not strFamFilePathName = "" Then
             ' Removes only the first space, the one the loop put before the first argument; the
             ' spaces inside the path stay.
             strFamFilePathName = Replace(strFamFilePathName, " ", "", 1, 1)
@@ -305,14 +308,16 @@ Partial Public Class frmAlbum
             strFamFilePathName = dlgNewFile.FileName
             Dim fil As New System.IO.FileInfo(strFamFilePathName)
             ' The window title and the last-file setting change only after the new file was
-            ' created.
+            ' created and its picture list loaded.
             If CreateDB(strFamFilePathName) Then
-                TOCLoad()
+                Dim blnListLoaded As Boolean = TOCLoad()
                 ' dtIndex is reset whenever another family file becomes current.
                 dtIndex = Nothing
-                Me.Text = Reflection.Assembly.GetExecutingAssembly().GetName().Name & " - " & fil.Name
-                SaveSetting(Reflection.Assembly.GetExecutingAssembly().GetName().Name, "OpenCreateFamFile", "LastFamilyFile", strFamFilePathName)
-                MessageBox.Show("Congratulations! You have just created a new family file. Now you can import a GEDCOM file by selecting Individuals > Import GEDCOM file." & ControlChars.NewLine & ControlChars.NewLine & "You can also use Pictures/Other Files > Add File to add pictures, audio/video clips and other files.", "New Family File Created!")
+                If blnListLoaded Then
+                    Me.Text = Reflection.Assembly.GetExecutingAssembly().GetName().Name & " - " & fil.Name
+                    SaveSetting(Reflection.Assembly.GetExecutingAssembly().GetName().Name, "OpenCreateFamFile", "LastFamilyFile", strFamFilePathName)
+                    MessageBox.Show("Congratulations! You have just created a new family file. Now you can import a GEDCOM file by selecting Individuals > Import GEDCOM file." & ControlChars.NewLine & ControlChars.NewLine & "You can also use Pictures/Other Files > Add File to add pictures, audio/video clips and other files.", "New Family File Created!")
+                End If
             End If
 
         End If

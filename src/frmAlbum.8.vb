@@ -42,7 +42,7 @@ Partial Public Class frmAlbum
 
 		SetToolbar()
 		dtgTOC.Enabled = True
-		dtgTOC.Controls(1).Enabled = True
+		If dtgTOC.Controls.Count > 1 Then dtgTOC.Controls(1).Enabled = True
 
 		mnuFileNew.Enabled = True
 		mnuFileOpen.Enabled = True
