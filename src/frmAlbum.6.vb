@@ -109,7 +109,7 @@ Partial Public Class frmAlbum
                 If strWhere <> "" Then strWhere = strWhere & " AND"
                 ' Neither bound is checked for null, so both must be set when this filter is on.
                 ' Each is placed between # as a Jet date literal.
-                strWhere = strWhere & " AlbumTOC.ModificationDate >= #" & .Item("ModifDateFrom") & "# AND AlbumTOC.ModificationDate <= #" & .Item("ModifDateTo") & "#"
+                strWhere = strWhere & " AlbumTOC.ModificationDate >= #" & CDate(.Item("ModifDateFrom")).ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND AlbumTOC.ModificationDate <= #" & CDate(.Item("ModifDateTo")).ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#"
             End If
 
             'Filter Category
@@ -427,7 +427,7 @@ Partial Public Class frmAlbum
         Try
             ' When every cell fits in the panel, no scrolling is needed.
             If dvAlbum.Count < (intPanelHeightInThxs * intThumbsInRow) Then
-                picSlice.Height = PixelsToTwipsY(picTGallery.Height)
+                picSlice.Height = picTGallery.Height
                 vsbSlice.Visible = False
             Else
 
@@ -486,6 +486,8 @@ Partial Public Class frmAlbum
                     If imgGallery.Height > 0 Then  'IE zero image werkies
                         grfThumbs.DrawImage(imgGallery, intRectsPerRow * 90 + intThumbsLeft, intRectsPerCol * 90 + intThumbsTop, imgGallery.Width, imgGallery.Height)
                     End If
+                    imgGallery.Dispose()
+                    ms.Dispose()
                 End If
                 ' The border is drawn even when Thumb is null, so cell n always matches dvAlbum
                 ' row n.
@@ -497,6 +499,7 @@ Partial Public Class frmAlbum
                 End If
             Next
 
+            grfThumbs.Dispose()
             picSlice.Image = bmpThumbs
 
             mnuPicListThumbView.Enabled = True
@@ -509,6 +512,8 @@ Partial Public Class frmAlbum
         Catch ex As Exception
             ' Any failure while decoding or drawing ends here with a message and is not passed to
             ' the caller.
+            Me.blnLoadingThumbs = False
+            Me.blnThumbsLoaded = False
             MessageBox.Show(ex.Message)
         End Try
     End Sub

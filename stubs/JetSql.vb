@@ -263,7 +263,7 @@ Namespace Global.System.Data.OleDb
                 If strToken.StartsWith("""") Then
                     lstTokens(i) = "'" & strToken.Substring(1, strToken.Length - 2).Replace("""""", """").Replace("'", "''") & "'"
                 ElseIf strToken.StartsWith("#") Then
-                    lstTokens(i) = "'" & EngineDate(ParseDate(strToken.Trim("#"c))) & "'"
+                    lstTokens(i) = "'" & EngineDate(Date.Parse(strToken.Trim("#"c), CultureInfo.InvariantCulture)) & "'"
                 ElseIf IsWord(strToken, "@@IDENTITY") Then
                     lstTokens(i) = "last_insert_rowid()"
                 ElseIf IsWord(strToken, "DISTINCTROW") Then
