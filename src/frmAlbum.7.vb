@@ -35,6 +35,7 @@ Partial Public Class frmAlbum
             Dim objBackPen
             objBackPen = New Pen(picSlice.BackColor, 2)
             grSlice.DrawRectangle(objBackPen, intLastThumbCol + 2, intLastThumbRow + 2, 86, 86)
+            objBackPen.Dispose()
         End If
         Dim intThumbCol, intThumbRow As Integer
         intThumbCol = (intThumbIndex Mod intThumbsInRow) * 90
@@ -42,7 +43,11 @@ Partial Public Class frmAlbum
         Dim objFPen
         objFPen = New Pen(Color.Lime, 2)
         grSlice.DrawRectangle(objFPen, intThumbCol + 2, intThumbRow + 2, 86, 86)
+        objFPen.Dispose()
+        grSlice.Dispose()
+        Dim imgOld As Image = picSlice.Image
         picSlice.Image = bmpImage
+        If Not IsNothing(imgOld) Then imgOld.Dispose()
         intLastThumbIndex = intThumbIndex
         'the thumbnail is on top of the visible area
         If ((picSlice.Top + Int(intThumbIndex / intThumbsInRow) * 90) < 0) Then
@@ -297,6 +302,7 @@ Partial Public Class frmAlbum
                 ' zero-length array for an empty file.
                 Dim img(fsImage.Length - 1) As Byte
                 fsImage.Read(img, 0, fsImage.Length)       ' Read binary data from the foto
+                fsImage.Close()
 
                 Dim dr As DataRow
                 dr = dtAlbum.NewRow
@@ -305,7 +311,7 @@ Partial Public Class frmAlbum
                 ' message box before anything is written.
                 dr("PicType") = Path.GetExtension(sPathName).Substring(1)
                 dr("Picture") = img
-                dr("FileSize") = fsImage.Length
+                dr("FileSize") = img.Length
                 dr("FileType") = FileType4List(Path.GetExtension(sPathName))
 
                 Dim frmNew As New frmNewFile
@@ -473,6 +479,7 @@ Partial Public Class frmAlbum
 
                     Dim img(fsImage.Length - 1) As Byte
                     fsImage.Read(img, 0, fsImage.Length)       ' Read binary data from the foto
+                    fsImage.Close()
 
                     If frmNew.UseFileNameAsTitle Then
                         cmdInsertUpload.Parameters("@Title").Value = Path.GetFileNameWithoutExtension(strPathName)
@@ -486,7 +493,7 @@ Partial Public Class frmAlbum
                     ' real size only for still pictures.
                     cmdInsertUpload.Parameters("@PicWidth").Value = drRow("PicWidth")
                     cmdInsertUpload.Parameters("@PicHeight").Value = drRow("PicHeight")
-                    cmdInsertUpload.Parameters("@FileSize").Value = fsImage.Length
+                    cmdInsertUpload.Parameters("@FileSize").Value = img.Length
                     Dim FType As Integer = FileType(CType(cmdInsertUpload.Parameters("@PicType").Value, String))
                     ' Parameter values persist between iterations, so a type code outside these
                     ' branches keeps the previous file's thumbnail.
@@ -499,12 +506,15 @@ Partial Public Class frmAlbum
                         bmpThumb.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
                         Dim thumb() As Byte = ms.ToArray()
                         cmdInsertUpload.Parameters("@Thumb").Value = thumb
+                        bmpThumb.Dispose()
+                        bmpPic.Dispose()
                     ElseIf FType = 2 OrElse FType = 3 Then
                         'Video
                         Dim fiMovieThumb As New FileInfo(strGraphicsDir + "\movie_thumb_transp.gif")
                         Dim fsMovieThumb As System.IO.FileStream = fiMovieThumb.OpenRead
                         Dim imgThumb(fsMovieThumb.Length - 1) As Byte
                         fsMovieThumb.Read(imgThumb, 0, fsMovieThumb.Length)
+                        fsMovieThumb.Close()
                         cmdInsertUpload.Parameters("@Thumb").Value = imgThumb
                     ElseIf FType = 4 Then
                         'PDF Document
@@ -512,6 +522,7 @@ Partial Public Class frmAlbum
                         Dim fsDocumentThumb As System.IO.FileStream = fiDocumentThumb.OpenRead
                         Dim imgThumb(fsDocumentThumb.Length - 1) As Byte
                         fsDocumentThumb.Read(imgThumb, 0, fsDocumentThumb.Length)
+                        fsDocumentThumb.Close()
                         cmdInsertUpload.Parameters("@Thumb").Value = imgThumb
                     ElseIf FType = 100 Then
                         'strange file type...do as if it were a PDF document
@@ -519,6 +530,7 @@ Partial Public Class frmAlbum
                         Dim fsDocumentThumb As System.IO.FileStream = fiDocumentThumb.OpenRead
                         Dim imgThumb(fsDocumentThumb.Length - 1) As Byte
                         fsDocumentThumb.Read(imgThumb, 0, fsDocumentThumb.Length)
+                        fsDocumentThumb.Close()
                         cmdInsertUpload.Parameters("@Thumb").Value = imgThumb
                     End If
                     cmdInsertUpload.ExecuteNonQuery()
