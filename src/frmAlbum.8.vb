@@ -280,6 +280,7 @@ Partial Public Class frmAlbum
 		If hti.Type = DataGrid.HitTestType.ColumnHeader Then
 			'Retrieve current row's Picture Primary Key
 			bind_mngr = BindingContext(celectv)
+			If bind_mngr.Position < 0 Then Exit Sub
 			intPicIDofCurRow = CInt(celectv(bind_mngr.Position).Item("PicId"))
 			' The grid column index is used directly as a table column index, so the grid's
 			' columns must keep the table's column order.
@@ -396,6 +397,8 @@ Partial Public Class frmAlbum
 		Catch ioobEx As IndexOutOfRangeException
 			' Do nothing: apparently the mouse went over the plus/min column
 			Return ""
+		Finally
+			gObj.Dispose()
 		End Try
 
 
