@@ -70,6 +70,7 @@ Public Class frmCategories
 
             ' Error not handled
             MsgBox(ex.ToString)
+            Close()
         End Try
 
     End Sub
