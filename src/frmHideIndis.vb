@@ -112,7 +112,7 @@ Friend Class frmHideIndis
 	#Region "Form event handlers"
 	Private Sub frmHideIndis_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		Cursor.Current = Cursors.WaitCursor
-		If dtIndex Is Nothing OrElse dtIndex.Rows.Count > 0 Then
+		If dtIndex Is Nothing OrElse dtIndex.Rows.Count = 0 Then
 			If Not BuildNameIndex() Then
 				MsgBox("The index of names does not exist. It will be generated" & vbCrLf _
 				   & "when you import a GEDCOM file.", MsgBoxStyle.Exclamation)
