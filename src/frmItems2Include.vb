@@ -162,6 +162,7 @@ Friend Class frmItems2Include
     ''' </summary>
     Private Sub cmdR2L_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdR2L.Click
         Dim RemovedIndex As Integer
+        If lvSelected.SelectedIndices.Count = 0 Then Exit Sub
         RemovedIndex = lvSelected.SelectedIndices(0)
         lvSelected.SelectedItems(0).Remove()
         If RemovedIndex = lvSelected.Items.Count Then
@@ -342,9 +343,9 @@ Friend Class frmItems2Include
 
     Private Sub lvSelected_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvSelected.SelectedIndexChanged
 
-        ' Only a single selection refreshes the buttons; a change that leaves nothing selected
+        ' A single selection or an empty one refreshes the buttons; a multiple selection
         ' does not update them here.
-        If sender.SelectedItems.Count = 1 Then
+        If sender.SelectedItems.Count <= 1 Then
             Call EnDisableUpDownButtons()
         End If
 
@@ -418,6 +419,7 @@ Friend Class frmItems2Include
                 .chkPrivate.CheckState = System.Windows.Forms.CheckState.Unchecked
             End If
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
