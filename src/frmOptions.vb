@@ -72,7 +72,9 @@ Public Class frmOptions
 
         ' SelectedItem is typed Object, so CodePage is looked up at run time on the chosen
         ' EncodingPair.
-        strCodepage = Me.cboEncoding.SelectedItem.CodePage
+        If Me.cboEncoding.SelectedItem IsNot Nothing Then
+            strCodepage = Me.cboEncoding.SelectedItem.CodePage
+        End If
 
         Me.Close()
 
