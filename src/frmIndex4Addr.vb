@@ -256,6 +256,8 @@ Friend Class frmIndex4Addr
 		End If
 		
 		FindRecord(strToFind)
+		cmdPrevious.Enabled = False
+		cmdNext.Enabled = False
 		' The grid takes the focus when it moves; typing goes on in the box.
 		txtName.Focus()
 		blnNowTyping = False

@@ -213,6 +213,8 @@ Friend Class frmPeople
             strThis = txtName.Text
         End If
         FindRecord(strThis)
+        cmdPrevious.Enabled = False
+        cmdNext.Enabled = False
         ' The grid takes the focus when it moves; typing goes on in the box.
         txtName.Focus()
 
