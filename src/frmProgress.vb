@@ -62,7 +62,7 @@ Partial Friend Class frmProgress
             ' Keeps the same share of characters as of visible label width, less four for the
             ' ellipsis: 150 of 200 pixels visible on a 40-character name gives 30 - 4 = 26
             ' characters.
-            lblItem2.Text = strName.Substring(0, sngRation * strName.Length - 4) & "..."
+            lblItem2.Text = strName.Substring(0, Math.Max(0, sngRation * strName.Length - 4)) & "..."
         End If
     End Sub
     Sub ShowNameSecondRow(ByVal strName As String)
@@ -72,7 +72,7 @@ Partial Friend Class frmProgress
             i = lblNewsFlash.Width - (lblNewsFlash.Right - Me.Width)
             sngRation = i / lblNewsFlash.Width
             ' Same cut as the upper row, measured on the second-row label.
-            lblNewsFlash.Text = strName.Substring(0, sngRation * strName.Length - 4) & "..."
+            lblNewsFlash.Text = strName.Substring(0, Math.Max(0, sngRation * strName.Length - 4)) & "..."
         End If
     End Sub
 End Class
