@@ -112,6 +112,7 @@ Friend Class frmQueries
 		Dim frm As New frmQueryDef()
 		Dim ret As System.Windows.Forms.DialogResult
 		ret = frm.ShowDialog(Me)
+		frm.Dispose()
 		If ret = Windows.Forms.DialogResult.OK Then
 			Me.Close()
 		End If
@@ -169,6 +170,7 @@ Friend Class frmQueries
 				cmdDelete.Enabled = True
 			End If
 		Else
+			theForm.Dispose()
 			Me.Close()
 		End If
 	End Sub
