@@ -222,6 +222,7 @@ Partial Friend Class frmQueryDef
         frmName.txtName.Text = ""
         frmName.blnNowTyping = False ' tells frmPeople to list all names
         frmName.ShowDialog()
+        frmName.Dispose()
         ' An empty name means no person was chosen, so the stored IndiId and label keep their
         ' previous values.
         If strSelectedIndiName <> "" Then
@@ -236,6 +237,10 @@ Partial Friend Class frmQueryDef
         ' back to the row.
         blnLoadingClosing = True
         SaveChanges()
+        If dtPicListQuery.GetChanges() IsNot Nothing Then
+            blnLoadingClosing = False
+            Exit Sub
+        End If
         ' Only OK hands the saved query's name to frmAlbumInst; Cancel always hands an empty
         ' string.
         frmAlbumInst.strQuery2Run = drvPicListQuery.Item("QueryName")
@@ -246,6 +251,7 @@ Partial Friend Class frmQueryDef
     'Handles cmdSave.Click
     Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSave.Click
         SaveChanges()
+        If dtPicListQuery.GetChanges() IsNot Nothing Then Exit Sub
         ' DataChanged is attached again after the reload so that later edits re-enable Save.
         ReadPicListQueryTable()
         AddHandler dtPicListQuery.ColumnChanged, AddressOf DataChanged
@@ -516,7 +522,7 @@ Partial Friend Class frmQueryDef
     Private Sub dcbPlace_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dcbPlace.TextChanged
         ' Writes are skipped while blnLoadingClosing is set, so loading the saved place and
         ' closing the form do not change the row.
-        If dcbPlace.Focus() And Not blnLoadingClosing Then
+        If dcbPlace.Focused AndAlso Not blnLoadingClosing Then
             drvPicListQuery.Item("Place") = dcbPlace.Text
         End If
     End Sub
@@ -542,8 +548,8 @@ Partial Friend Class frmQueryDef
             drvPicListQuery.EndEdit()
             daPicListQuery.Update(dtPicListQuery)
         Catch ex As Exception
-            ' Errors are shown and not rethrown, so cmdOK_Click still closes the dialog and
-            ' cmdSave_Click still reloads after a failed update.
+            ' Errors are shown and not rethrown; cmdOK_Click and cmdSave_Click stop when a failed
+            ' update leaves pending changes in the table.
             MessageBox.Show(ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
         End Try

@@ -142,6 +142,7 @@ Public Class FilterTests
                                                         .chkPicDateFilter.CheckState = CheckState.Checked
                                                         .cmdSelPicDateFrom.PerformClick()
                                                         .chkPlaceFilter.CheckState = CheckState.Checked
+                                                        .dcbPlace.Focus()
                                                         .dcbPlace.Text = "Harbour"
                                                         .chkTitleFilter.CheckState = CheckState.Checked
                                                         .txtTitleContains.Text = "sings"
