@@ -102,6 +102,7 @@ Friend Class frmSelectSetup4Browser
             frmwebSite = New frmWebBrowser()
             frmwebSite.webWindow.Navigate(strWebPage)
             frmwebSite.ShowDialog()
+            frmwebSite.Dispose()
         End If
     End Sub
 #End Region
