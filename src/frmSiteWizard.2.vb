@@ -75,7 +75,7 @@ Partial Friend Class frmSiteWizard
 		End If
 		If MessageBox.Show("Do you want to delete the selected tree definition permanently?" & vbNewLine & vbNewLine & "To delete, click Yes; otherwise click No.", "Deleting family tree", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> System.Windows.Forms.DialogResult.Yes Then Exit Sub
 		
-		DR = dtTreeHeads.Rows.Item(BindingContext.Item(dvTreeHeads).Position)
+		DR = dvTreeHeads.Item(BindingContext.Item(dvTreeHeads).Position).Row
 		' The key is read before Delete because a deleted row's current values can no longer be
 		' read.
 		TreeNumberValue = DR.Item("TreeNumber")
@@ -119,7 +119,7 @@ Partial Friend Class frmSiteWizard
 				MessageBox.Show("Cannot use a network address, " & strFolder & ". (Hint: You may first try to map this address as a network drive.)", "Cannot use network drive", MessageBoxButtons.OK, MessageBoxIcon.Error)
 			Else
 				'Allow only the root of a drive to have a trailing blackslash
-				If strFolder.EndsWith("\") Then
+				If strFolder.EndsWith("\") AndAlso Not strFolder.EndsWith(":\") Then
 					strFolder = strFolder.Substring(0, strFolder.Length - 1)
 				End If
 				txtWebPageFolderLoc.Text = strFolder
@@ -200,16 +200,21 @@ Partial Friend Class frmSiteWizard
 		dlg.Title = "Select Picture"
 		If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
 			Cursor = Cursors.WaitCursor
-			DisplayEmblem(Image.FromFile(dlg.FileName))
-			Dim strm As New IO.MemoryStream
-			' Whatever the source format, the picture is saved as JPEG, which is why the file type
-			' stored is "jpg".
-			picEmblem.Image.Save(strm, System.Drawing.Imaging.ImageFormat.Jpeg)
-			PictureData = strm.ToArray()
-			'Set the database fields for this record
-			drvWebSiteInfo.Item("EmblemPicture") = PictureData
-			drvWebSiteInfo.Item("EmblemFiletype") = "jpg"
-			Cursor = Cursors.Default
+			Try
+				DisplayEmblem(Image.FromFile(dlg.FileName))
+				Dim strm As New IO.MemoryStream
+				' Whatever the source format, the picture is saved as JPEG, which is why the file type
+				' stored is "jpg".
+				picEmblem.Image.Save(strm, System.Drawing.Imaging.ImageFormat.Jpeg)
+				PictureData = strm.ToArray()
+				'Set the database fields for this record
+				drvWebSiteInfo.Item("EmblemPicture") = PictureData
+				drvWebSiteInfo.Item("EmblemFiletype") = "jpg"
+			Catch PicEx As System.Exception
+				MessageBox.Show("Cannot use this picture: " & PicEx.Message)
+			Finally
+				Cursor = Cursors.Default
+			End Try
 		End If
 	End Sub
 	
