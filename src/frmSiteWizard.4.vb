@@ -131,6 +131,7 @@ SetStepError:
                 Me.Cursor = Cursors.Default
             Case Else
                 MsgBox(Err.Description)
+                Me.Cursor = Cursors.Default
         End Select
 
     End Sub
