@@ -449,7 +449,7 @@ Partial Module modGlobs
 
             ' This name must match the file written at the top of the loop, since the IMG and A
             ' tags below point at it.
-            strPicImage = "Pic" & row.Item("PicId") & "." & row.Item("PicType")
+            strPicImage = "Pic" & row.Item("PicId") & "." & Trim(row.Item("PicType"))
 
 
             'Show the picture according to its file type.
