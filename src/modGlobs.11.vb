@@ -98,9 +98,9 @@ Partial Module modGlobs
 
                 ' OleDb binds parameters by position, not by name, so the two Parameters.Add calls
                 ' must stay in the same order as @Tag and @OrigRowCount in the text. For each tag
-                ' that has a Fact, rows with that Tag whose Num is at or above the original count
+                ' that has a Fact, rows with that Tag whose Num is above the original count
                 ' are removed.
-                strSQL = "DELETE FROM SchemaIndi WHERE Tag = @Tag AND Num >= @OrigRowCount"
+                strSQL = "DELETE FROM SchemaIndi WHERE Tag = @Tag AND Num > @OrigRowCount"
                 Dim cmdDeleteIndi As New OleDbCommand(strSQL, cnnFamily)
                 cmdDeleteIndi.Parameters.Add("@Tag", drIndifact("Tag"))
                 cmdDeleteIndi.Parameters.Add("@OrigRowCount", intOrigIndiRowCount)
@@ -198,7 +198,7 @@ Partial Module modGlobs
 
             For Each drFamfact As DataRow In tblFams.Rows
 
-                strSQL = "DELETE FROM SchemaFam WHERE Tag = @Tag AND Num >= @OrigRowCount"
+                strSQL = "DELETE FROM SchemaFam WHERE Tag = @Tag AND Num > @OrigRowCount"
                 Dim cmdDeleteFam As New OleDbCommand(strSQL, cnnFamily)
                 cmdDeleteFam.Parameters.Add("@Tag", drFamfact("Tag"))
                 cmdDeleteFam.Parameters.Add("@OrigRowCount", intOrigFamRowCount)
@@ -506,7 +506,7 @@ Partial Module modGlobs
 
             ' now update the content of ChildNo with the order children were created
             ' for each family
-            strSQL = "SELECT RecId, FamId, ChildNo FROM Fam2Child"
+            strSQL = "SELECT RecId, FamId, ChildNo FROM Fam2Child ORDER BY FamId, RecId"
             Dim cmdSelectF2C As New OleDbCommand(strSQL, cnnFamily)
             Dim daFams2Child As New OleDbDataAdapter(cmdSelectF2C)
             ' This builder relies on the RecId primary key added just above. Without it,
@@ -555,7 +555,7 @@ Partial Module modGlobs
 
             ' now update the content of SpouseNo with the order marriage was created
             ' for each spouse
-            strSQL = "SELECT RecId, SpouseId, SpouseNo FROM Spouse2Fam"
+            strSQL = "SELECT RecId, SpouseId, SpouseNo FROM Spouse2Fam ORDER BY SpouseId, RecId"
             Dim cmdSelectS2CC As New OleDbCommand(strSQL, cnnFamily)
             Dim daSpouses2Fam As New OleDbDataAdapter(cmdSelectS2CC)
             ' This builder relies on the RecId primary key added just above. Without it,
