@@ -8,8 +8,8 @@ Imports VB = Microsoft.VisualBasic
 Partial Module modGlobs
 
     Public Sub UpgradeDBto5Dot1()
-        ' One Try covers every step, so the first failing statement skips all the rest. If
-        ' TypeShow already exists, the WebSiteInfo font columns are never added either.
+        ' Each table's steps have their own Try, so the first failing statement skips only the
+        ' rest of that table's steps. If TypeShow already exists, the font columns are still added.
         Try
             Dim sSQL As String = "ALTER TABLE PicListQueries ADD TypeShow BIT"
             Dim cmd As New OleDbCommand(sSQL, cnnFamily)
@@ -32,8 +32,12 @@ Partial Module modGlobs
             ", TypeFilter = " & False & ", TypeSort = " & 0
             cmd = New OleDbCommand(sSQL, cnnFamily)
             cmd.ExecuteNonQuery()
-            sSQL = "ALTER TABLE WebSiteInfo ADD FontFamily CHAR(30)"
-            cmd = New OleDbCommand(sSQL, cnnFamily)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+        Try
+            Dim sSQL As String = "ALTER TABLE WebSiteInfo ADD FontFamily CHAR(30)"
+            Dim cmd As New OleDbCommand(sSQL, cnnFamily)
             cmd.ExecuteNonQuery()
             sSQL = "ALTER TABLE WebSiteInfo ADD FontSize INTEGER"
             cmd = New OleDbCommand(sSQL, cnnFamily)
