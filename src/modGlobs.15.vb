@@ -109,6 +109,11 @@ Partial Module modGlobs
             Exit Function
         End If
 
+        If blnAlreadyProcessed = True Then
+            iapDuplicateInfo.AppearsAsIndi = True
+            dicUniqueIds.Item(CStr(intIndiId)) = iapDuplicateInfo
+        End If
+
         drvSorted = New DataView
         drvSorted.Table = dtIndi2Page
         drvSorted.RowFilter = "IndiId = " & intIndiId
@@ -223,6 +228,7 @@ Partial Module modGlobs
 
             rdrSpouseFamilies.Close()
 
+            blnThereIsAttachedParents = False
             ' A negative spouse id writes no spouse line.
             If intSpouseId > -1 Then
                 clsSpouse = New clsSpouseInfo(intSpouseId, dtrTemp("FamId"), drvWebSiteInfo("SetupName"))

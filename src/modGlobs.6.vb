@@ -134,6 +134,10 @@ Partial Module modGlobs
                 End If
                 Return 0
             End If
+            If blnDupIndi Then
+                viaIndiAlreadyProcessed.AppearsAsIndi = True
+                dicUniqueIds.Item(CStr(intIndiId)) = viaIndiAlreadyProcessed
+            End If
             tsoLogFile.WriteLine(CStr(Now) & " In MakeOutline: IndiId = " & CStr(intIndiId) & ": After checking that indi is not duplicate")
 
             '==========================================================================================================================================================
@@ -260,6 +264,7 @@ Partial Module modGlobs
                 rs.Close()
                 ' A spouse id of -1 means the family has no spouse on that side. Its children are
                 ' still processed.
+                blnSpouseBypassed = False
                 If intSpouse > -1 Then
 
                     ' Now create the object 'objSpouse4Page' for that spouse

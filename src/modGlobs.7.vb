@@ -307,6 +307,7 @@ Partial Module modGlobs
                 intFam1stRowSpan = intFam1stRow
             End If
 
+            bIsDuplicate = False
             If intSpouseIndiId > -1 Then
                 'We have a spouse so find out whether he/she can be shown
                 neicCurrSpouseInfo = New clsSpouseInfo(intSpouseIndiId, drFam.Item("FamId"), drvWebSiteInfo.Item("SetupName"))
@@ -338,8 +339,7 @@ Partial Module modGlobs
             bln1stChildFound = False
 
             ' Children are read only when no new page was spun off for this person, the generation
-            ' limit is not reached, and the spouse is not hidden. bIsDuplicate is reset only when
-            ' a spouse is shown.
+            ' limit is not reached, and the spouse is not hidden.
             If Not bInThisCall And intCurrGen < intMaxTotalGens And Not bIsDuplicate Then
                 ' Sorted by ChildNo, so children are laid out top to bottom in birth order.
                 strNewSQL = "SELECT * FROM Fam2Child WHERE FamId = @FamId ORDER BY ChildNo"
