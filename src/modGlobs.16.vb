@@ -253,6 +253,7 @@ Partial Module modGlobs
 
         strItemText = lvi.SubItems(intCol).Text
         intItemTextWidth = CInt(g.MeasureString(strItemText, lvi.Font).Width)
+        g.Dispose()
         intColumnWidth = lvi.ListView.Columns(intCol).Width
 
         If intItemTextWidth + 6 >= intColumnWidth Then
