@@ -44,9 +44,10 @@ Partial Module modGlobs
     ''' Expects the extension without its dot; the first list that matches wins, so "aif", which
     ''' appears in both the media player and QuickTime lists, returns 2, not 3. Returns 1 image, 2
     ''' media player, 3 QuickTime, 4 PDF, 100 anything else.
+    ''' An empty extension returns 1, so Add Multiple's blank record shows in the picture viewer.
     ''' </summary>
     Public Function FileType(ByVal strFileExtension As String) As Integer
-        Dim regMatch As New Regex("\." & strFileExtension, RegexOptions.IgnoreCase)
+        Dim regMatch As New Regex("\." & Regex.Escape(strFileExtension) & "\b", RegexOptions.IgnoreCase)
         If regMatch.IsMatch(strStillImageFileTypes) Then
             Return 1
         Else
@@ -66,11 +67,10 @@ Partial Module modGlobs
         End If
     End Function
     ''' <summary>
-    ''' Expects the extension with its leading dot, unlike FileType, because the pattern only
-    ''' escapes the first character.
+    ''' Expects the extension with its leading dot, unlike FileType.
     ''' </summary>
     Public Function FileType4List(ByVal strFileExtension As String) As String
-        Dim regMatch As New Regex("\" & strFileExtension, RegexOptions.IgnoreCase)
+        Dim regMatch As New Regex("\*" & Regex.Escape(strFileExtension) & "\b", RegexOptions.IgnoreCase)
         If regMatch.IsMatch(strStillImageFileTypes) Then
             Return "Still Image"
         Else
