@@ -14,7 +14,7 @@ Partial Module modGlobs
         ' Stays False unless the read reaches the end of the file.
         ImportGEDCOM = False
         ' Checked by TITL: once this is True, TITL no longer sets the title. It is declared
-        ' outside the record loop, so it keeps its value from one person to the next.
+        ' outside the record loop and reset at the start of each person.
         Dim blnNotesStartWithAlias As Boolean = False
         ' Filled from PEDI lines under a person's FAMC and read when a FAM record lists that
         ' child. Lives for the whole import.
@@ -272,6 +272,7 @@ Partial Module modGlobs
                             ' Reset for each person, so only that person's first NAME becomes the
                             ' main name.
                             blnNameChecked = False
+                            blnNotesStartWithAlias = False
                             ThisGedReader.ReadLine()
                             While ThisGedReader.Level > 0
                                 Select Case ThisGedReader.Level                        ' Process Level 1 lines
@@ -356,6 +357,7 @@ Partial Module modGlobs
                                                                             strAlsoKnownAsGivn = ThisGedReader.LineValue
                                                                         Case "NICK"
                                                                             strAlsoKnownAsNickName = ThisGedReader.LineValue
+                                                                            strAlsoKnownAs = IIf(strAlsoKnownAs <> "", strAlsoKnownAs & ", ", "") & strAlsoKnownAsNickName
                                                                         Case "SPFX"
                                                                             strAlsoKnownAsSpfx = ThisGedReader.LineValue
                                                                         Case "SURN"
@@ -764,12 +766,12 @@ Partial Module modGlobs
                             'Notes will have picture names based on the name of the person - so if we add/remove a name later
                             'We'd better keep this filename parallel to the parent
                             Dim strName As String = strSurnPrefix & " " & strSurname & ", " & strTitle & " " & strGivenName & " " & strSuffix
-                            strName = Replace(strName, "'", "''")
                             strSQL = "UPDATE Pic2Person SET Name = @Name WHERE PersId = @PersId"
                             With New System.Data.OleDb.OleDbCommand(strSQL, cnnFamily)
                                 .Parameters.Add("@Name", strName)
                                 .Parameters.Add("@PersId", lngId)
                                 .CommandType = CommandType.Text
+                                .ExecuteNonQuery()
                             End With
                         Case "FAM"
                             Dim intXrefi As Integer = ThisGedReader.XrefId
@@ -1042,7 +1044,6 @@ Partial Module modGlobs
                                                                         Else
                                                                             strLabel = ThisGedReader.LineValue
                                                                         End If
-                                                                        strLabel = Replace(strLabel, "'", "''")
                                                                         strSQL = "SELECT Num FROM SchemaFam WHERE Label = @Label"
                                                                         Dim cmd1 = New System.Data.OleDb.OleDbCommand(strSQL, cnnFamily)
                                                                         cmd1.Parameters.Add("@Label", strLabel)
@@ -1097,7 +1098,7 @@ Partial Module modGlobs
                                                     ' For the partnership label the status leads the
                                                     ' place, for example "Married, in Ohio". With no
                                                     ' place, the status is stored alone.
-                                                    If strLabel = "Partnership Beginning Status" Then
+                                                    If blnFactRecorded AndAlso strLabel = "Partnership Beginning Status" Then
                                                         If strEventPlace <> "" Then
                                                             strEventPlace = strFAMSstat & ", in " & strEventPlace
                                                         Else
