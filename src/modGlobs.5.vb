@@ -31,7 +31,8 @@ Partial Module modGlobs
         ' Test if note is a recordid - i.e. a continuation of a record subject
 
         Dim strBuffer As String = objGedcomReader.LineValue
-        Dim intNoteRef As Integer = ExtractID(strBuffer)
+        Dim intNoteRef As Integer = -1
+        If Left(strBuffer, 1) = "@" And Right(strBuffer, 1) = "@" Then intNoteRef = ExtractID(strBuffer)
 
         ' -1 means the value is not a record reference, so it is note text to be stored as a new
         ' record.
@@ -286,6 +287,7 @@ Partial Module modGlobs
             End If
 
         Catch ex As Exception
+            blnIndexLoadInProgress = False
             MsgBox(ex.Message, MsgBoxStyle.OkOnly)
         End Try
 
