@@ -283,8 +283,8 @@ Partial Module modGlobs
                                 ' later families once the person's descendants moved to a new
                                 ' page. So a spouse shown on both this page and the continuation
                                 ' page is counted only once.
+                                viaSpouseAlreadyProcessed = dicUniqueIds.Item(CStr(intSpouse))
                                 If Not (bln1stOnPage Or intSpouseNoOfProcessings > 1 And blnSkipIndi) Then
-                                    viaSpouseAlreadyProcessed = dicUniqueIds.Item(CStr(intSpouse))
                                     viaSpouseAlreadyProcessed.DuplicatesAlreadyFound = viaSpouseAlreadyProcessed.DuplicatesAlreadyFound + 1
                                     dicUniqueIds.Item(CStr(intSpouse)) = viaSpouseAlreadyProcessed
                                 End If

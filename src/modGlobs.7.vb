@@ -328,6 +328,8 @@ Partial Module modGlobs
                         SpouseProcessed.DuplicatesAlreadyFound += 1
                         dicUniqueIds.Item(CStr(intSpouseIndiId)) = SpouseProcessed
                         strInstance = CStr(SpouseProcessed.DuplicatesAlreadyFound)
+                    Else
+                        strInstance = CStr(dicUniqueIds.Item(CStr(intSpouseIndiId)).DuplicatesAlreadyFound)
                     End If
                 Else
                     'Don't show the spouse because the spouse is living and the viewer is not
