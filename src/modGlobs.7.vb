@@ -402,7 +402,6 @@ Partial Module modGlobs
                             Call WriteOutlineBottom(swNewOut)
                             swNewOut.Close()
                         Else
-                            bln1stChildFound = True
                             'Place the child and his/her descendants on the current page
                             intRetVal = MakeDescTree(intChildrenPersId, intCurrGen + 1, swOutFile, _
                                 False, strExportDir, layPageLayout, intTotalRows, intNext1stRow, _
@@ -417,9 +416,10 @@ Partial Module modGlobs
                             End If
 
                             'Now to reset the rows for the next iteration of the loop
-                            If intChildNo = 1 And intNext1stRow > intFam1stRow Then
+                            If Not bln1stChildFound And intNext1stRow > intFam1stRow Then
                                 intFam1stRow = intNext1stRow
                             End If
+                            bln1stChildFound = True
                             intThisFamLastRow = intNext1stRow
                             intFam1stRowSpan = intLastRow
                         End If
@@ -800,7 +800,7 @@ Partial Module modGlobs
                                     If intColCtr > 0 Or colPageOwnerIds.Count = 1 Then
                                         drNewRow = dtIndi2Page.NewRow
                                         drNewRow.Item("IndiId") = intCellIndiId
-                                        drNewRow.Item("Instance") = dicUniqueIds.Item(CStr(intCellIndiId)).DuplicatesAlreadyFound
+                                        drNewRow.Item("Instance") = strInstance
                                         drNewRow.Item("AncestorId") = colPageOwnerIds.Item(1)
                                         drNewRow.Item("TreeNumber") = intTreeNumber
                                         drNewRow.Item("PageOwnerId") = strPageOwnerId
@@ -846,10 +846,11 @@ Partial Module modGlobs
                                 'Add the tree #
                                 cmdMainEntry.Parameters.Add("@TreeNumber", intTreeNumber)
                                 datrMainEntry = cmdMainEntry.ExecuteReader
-                                datrMainEntry.Read()
-                                swOutFile.WriteLine("" & vbTab & vbTab & vbTab & "<DIV ALIGN=""CENTER""><A HREF=""DescTree_" _
-                                    & CStr(intTreeNumber) & "_" & datrMainEntry.Item("PageOwnerId") & ".html#" & objEntryId _
-                                    & "_I"">Click here for main entry of this person.</A></DIV >")
+                                If datrMainEntry.Read() Then
+                                    swOutFile.WriteLine("" & vbTab & vbTab & vbTab & "<DIV ALIGN=""CENTER""><A HREF=""DescTree_" _
+                                        & CStr(intTreeNumber) & "_" & datrMainEntry.Item("PageOwnerId") & ".html#" & objEntryId _
+                                        & "_I"">Click here for main entry of this person.</A></DIV >")
+                                End If
                                 swOutFile.WriteLine("" & vbTab & vbTab & vbTab & "</FONT>")
                                 datrMainEntry.Close()
 
