@@ -194,6 +194,7 @@ Partial Module modGlobs
         flnTopInfile = New StreamReader(strHtmlDir & "\outlinetop.html")
 
         'Put translated title in the page
+        On Error Resume Next
         strLine = flnTopInfile.ReadLine()
         Do While strLine IsNot Nothing
             strLine = VB.Replace(strLine, "$DescendantsOf", CStr(dicCaptions("DESCENDANTSOF")))
@@ -210,7 +211,6 @@ Partial Module modGlobs
         flnTopInfile.Close()
         ' Returns 0 when Err holds no error, 4 for error 5 after a message about uninstalled
         ' characters, and 99 for any other error after showing its description.
-        On Error Resume Next
         Select Case Err.Number
 
             Case 0
