@@ -16,6 +16,7 @@ Partial Module modGlobs
         cmd.Parameters.Add("@IndiId", intIndiId)
         Dim rs As OleDbDataReader = cmd.ExecuteReader()
 
+        Try
         With rs
             If Not .HasRows Then
                 .Close()
@@ -65,6 +66,9 @@ Partial Module modGlobs
             .Close()
 
         End With
+        Finally
+            rs.Close()
+        End Try
 
     End Sub
 
@@ -107,6 +111,12 @@ Partial Module modGlobs
 
         iAt = InStr(1, strAddress, "@")
         iLastDot = InStrRev(strAddress, ".")
+        If iAt = 0 OrElse iLastDot < iAt Then
+            strPart1 = strAddress
+            strPart2 = ""
+            strPart3 = ""
+            Exit Sub
+        End If
         strPart1 = Left(strAddress, iAt - 1)
         strPart2 = Mid(strAddress, iAt + 1, iLastDot - iAt - 1)
         strPart3 = Mid(strAddress, iLastDot + 1)
