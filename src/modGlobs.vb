@@ -321,7 +321,7 @@ Partial Module modGlobs
     Dim objConnection As OleDbConnection = New OleDbConnection
     Dim objCommand As OleDb.OleDbCommand = New OleDbCommand
     Dim strSQLStatement As String
-    Dim objReader As OleDbDataReader
+    Dim objReader As OleDbDataReader = Nothing
     Dim intMsgResult As Integer
     Dim strFileVersion As String
     Dim strConnectString As String
@@ -448,6 +448,8 @@ Partial Module modGlobs
       Cursor.Current = Cursors.Default
       Return True
     Catch Exc As Exception
+      If objReader IsNot Nothing Then objReader.Close()
+      objConnection.Close()
       MessageBox.Show(Exc.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
       Return False
     End Try
