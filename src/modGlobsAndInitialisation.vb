@@ -64,10 +64,10 @@ Partial Module modGlobs
 
         ' The page file is opened and its header written only on a page's first picture. swOut is
         ' ByRef so the caller holds the open writer for the following calls. The file is opened
-        ' for append, so existing content is kept.
+        ' for overwrite, so existing content is replaced.
         If intPosInTable = 1 Then
             srchtThumbGall = New StreamReader(strHtmlDir & "\thumbgalltop.html")
-            swOut = New StreamWriter(strExportDir & "\Thumbs" & strPageOwner & intCurrentThumbPage & ".html", True)
+            swOut = New StreamWriter(strExportDir & "\Thumbs" & strPageOwner & intCurrentThumbPage & ".html", False)
             strLine = srchtThumbGall.ReadLine()
             While Not strLine Is Nothing
                 strLine = strLine.Replace("$PageOwner", strTitle)
