@@ -255,6 +255,17 @@ Public Class GedcomTests
         Assert.Equal("ABT 1850|BET 1850 AND 1851|", Rows("SELECT EventDate FROM IndiEvents ORDER BY RecId"))
     End Sub
 
+    ''' <summary>A title after someone else's name parts, and a note that is only digits.</summary>
+    <Fact>
+    Public Sub ImportKeepsEachPersonsTitleAndNotesOfDigits()
+        NewFamilyFile("titles")
+        frmAlbumInst = New frmAlbum
+        Assert.True(ImportGEDCOM(GedFile("titles.ged", {"0 @I1@ INDI", "1 NAME A /B/", "2 GIVN A", "0 @I2@ INDI", "1 NAME C /D/",
+            "1 TITL Dr", "1 NOTE 1850", "0 TRLR"})))
+        Assert.Equal("1 |2 Dr", Rows("SELECT Id & ' ' & Title FROM Indi ORDER BY Id"))
+        Assert.Equal("2 1850", Rows("SELECT I.IndiId & ' ' & N.NoteText FROM Indi2Note I, Notes N WHERE N.NoteRef = I.NoteRef"))
+    End Sub
+
     <Fact>
     Public Sub ExtractIdReadsTheNumberOfAPointer()
         Assert.Equal({12, 3, 1203, 7, Int32.MaxValue - 5, -1}, {"@I12@", "@F3@", "@I12-3@", "@N7@", "@X5@", "@SUBM@"}.Select(Function(s) ExtractID(s)))
