@@ -83,6 +83,7 @@ Public Class WebSiteTests
 1 HUSB @I1@
 1 WIFE @I2@
 1 CHIL @I3@
+2 _FREL Adopted
 1 CHIL @I6@
 1 MARR
 2 DATE 1878
@@ -160,6 +161,8 @@ Public Class WebSiteTests
     Public Sub FinishBuildsTheSiteAndBuildsItAgainTheSame()
         Dim strSite As String = NewSite("website", 1, "Outline", 3, "Descendant Tree", 1, "CollapsiTree")
         Sql("INSERT INTO HiddenIndis (PrimInd, SetupId, IndiId, WithOffspring) SELECT '6_2', SetupId, 6, False FROM WebSiteInfo WHERE SetupName = 'Site'")
+        Sql("INSERT INTO SelectedItems (SetupName, Fact, Label, Type, ShowInChart, BeforeItem, BeforePlace, AfterItem, Private, ItemsTable) " &
+            "SELECT 'Site', Num, Label, 'r', True, 'Father:', '', '', False, 'Fam2Child' FROM SchemaIndi WHERE FTMFact = '_FREL'")
         Build()
         Dim dicPages As Dictionary(Of String, String) = ReadSite(strSite)
         Assert.True(dicPages.ContainsKey("index.html"))
@@ -173,7 +176,7 @@ Public Class WebSiteTests
             Next
         Next
         Dim strAll As String = String.Join(vbLf, dicPages.Values)
-        For Each strSeen As String In {"Descendants of", "John Smith", "Peter Smith", "Tom Smith", "1850", "Boston", "John was a carpenter.", "mailto:john@example.org", "Parish register of Boston", "Marriage records", "Wedding day", "Taken in the garden"}
+        For Each strSeen As String In {"Descendants of", "John Smith", "Peter Smith", "Tom Smith", "1850", "Boston", "John was a carpenter.", "mailto:john@example.org", "Parish register of Boston", "Marriage records", "Wedding day", "Taken in the garden", "Father: Adopted"}
             Assert.Contains(strSeen, strAll)
         Next
         Assert.DoesNotContain("Rose", strAll)
