@@ -487,6 +487,15 @@ Public Class FileRecordTests
         Assert.Equal(New Size(50, 40), MakeThumb(New Bitmap(50, 40)).Size)
     End Sub
 
+    ''' <summary>A photo of nine million pixels, all black, becomes all white.</summary>
+    <Fact>
+    Public Sub EqualizingALargePhotoSpreadsItsValues()
+        Using bmpIn As New Bitmap(3000, 3000), bmpOut As New Bitmap(3000, 3000)
+            Call New clsImageProc(bmpIn, bmpOut).EqualizeHisto()
+            Assert.Equal(Color.White.ToArgb(), bmpOut.GetPixel(2999, 2999).ToArgb())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub TypingInTheIndexesKeepsTheTextAndSelectsTheFirstMatch()
         Using frm As frmAlbum = Album("Typing"), ans As New DialogAnswerer()
