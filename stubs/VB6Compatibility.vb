@@ -41,10 +41,6 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
             Return X * TwipsPerPixel()
         End Function
 
-        Public Function PixelsToTwipsY(ByVal Y As Double) As Double
-            Return Y * TwipsPerPixel()
-        End Function
-
         Public Function Format(ByVal Expression As Object, Optional ByVal Style As String = "") As String
             Return Strings.Format(Expression, Style)
         End Function
