@@ -109,7 +109,7 @@ Partial Friend Class frmSetups
             TestDV.RowFilter = "SetupName = '" & NewSetupName.Replace("'", "''") & "'"
             If TestDV.Count > 0 Then
                 ' 16 is the MsgBox style for the critical icon.
-                MsgBox("You have already a setup named """ & NewSetupName & """." & vbCrLf & vbCrLf & "Please select another name.", 16, "Duplicate setup name")
+                MsgBox("You have already a setup named """ & NewSetupName & """." & vbCrLf & vbCrLf & "Please select another name.", MsgBoxStyle.Critical, "Duplicate setup name")
                 Exit Sub
             End If
         End If

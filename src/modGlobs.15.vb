@@ -164,7 +164,7 @@ Partial Module modGlobs
         ' without an expander.
         If tblTemp.Rows.Count = 0 Then
             If intIndiId = colAncestors.Item(1) Then
-                MsgBox("Can't build the tree because the selected ancestor, " & vbNewLine & vbNewLine & strSelectedIndiName & vbNewLine & vbNewLine & "has no families. " & vbNewLine & vbNewLine & "Please select another ancestor.", lyTeeDown, "Family-less Ancestor")
+                MsgBox("Can't build the tree because the selected ancestor, " & vbNewLine & vbNewLine & strSelectedIndiName & vbNewLine & vbNewLine & "has no families. " & vbNewLine & vbNewLine & "Please select another ancestor.", MsgBoxStyle.Critical, "Family-less Ancestor")
                 MakeCollapsiTree = 2
                 Exit Function
             Else
@@ -198,7 +198,7 @@ Partial Module modGlobs
                    vbNewLine & vbNewLine & "0 @F" & dtrTemp("FamId") & "@ FAM" & vbNewLine & vbNewLine & _
                    "If that line is missing, then your GEDCOM file is corrupt and you must " & _
                    "re-create it; otherwise please email that file to support@helpdesk.example.", _
-                   lyTeeDown, "Missing family record")
+                   MsgBoxStyle.Critical, "Missing family record")
                 MakeCollapsiTree = 3
                 Exit Function
             End If

@@ -202,7 +202,7 @@ Partial Module modGlobs
                     MsgBox("Can't build the tree because the selected ancestor, " & vbNewLine & vbNewLine & _
                     strSelectedIndiName & vbNewLine & vbNewLine & _
                     "has no families. " & vbNewLine & vbNewLine & _
-                    "Please select another ancestor.", lyTeeDown, "Family-less Ancestor")
+                    "Please select another ancestor.", MsgBoxStyle.Critical, "Family-less Ancestor")
                     Return 2
                 Else
                     tsoLogFile.WriteLine(CStr(Now) & " In MakeOutline: IndiId = " & CStr(intIndiId) & ": Before MakeIndiOutlineLine")
@@ -232,7 +232,7 @@ Partial Module modGlobs
                     "Please check your GEDCOM file for line" & vbNewLine & vbNewLine & _
                     "0 @F" & datRowSpouse("FamId") & "@ FAM" & _
                     vbNewLine & vbNewLine & _
-                    "If that line is missing, then your GEDCOM file is corrupt and you must re-create it; otherwise please email that file to support@genealogy-help.example.", lyTeeDown, "Missing family record")
+                    "If that line is missing, then your GEDCOM file is corrupt and you must re-create it; otherwise please email that file to support@genealogy-help.example.", MsgBoxStyle.Critical, "Missing family record")
                     Return 3
                 End If
                 rs.Read()

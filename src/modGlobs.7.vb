@@ -231,7 +231,7 @@ Partial Module modGlobs
                     & vbCrLf & vbCrLf _
                     & "has no families. " _
                     & vbCrLf & vbCrLf _
-                    & "Please select another ancestor.", lyTeeDown, _
+                    & "Please select another ancestor.", MsgBoxStyle.Critical, _
                     "Family-less Ancestor")
                 MakeDescTree = 2
                 Exit Function
@@ -278,7 +278,7 @@ Partial Module modGlobs
                     & vbCrLf & vbCrLf _
                     & "If that line is missing, then your GEDCOM file is corrupt" _
                     & " and you must re-create it; otherwise please email that" _
-                    & " file to support@familytree-software.example.", lyTeeDown, _
+                    & " file to support@familytree-software.example.", MsgBoxStyle.Critical, _
                     "Missing family record")
                 MakeDescTree = 3
                 Exit Function
