@@ -1,5 +1,5 @@
 ''' <summary>
-''' A section hosted by Toolbar.Initalize. Its caption strip, captionHeight pixels tall, is drawn
+''' A section hosted by Toolbar.ToolPanelHost. Its caption strip, captionHeight pixels tall, is drawn
 ''' here, and a click on it asks the parent to open this section.
 ''' </summary>
 Public Class ToolPanel
@@ -12,9 +12,9 @@ Public Class ToolPanel
     Private _caption As Rectangle = New Rectangle()
     Private _client As Rectangle = New Rectangle()
     Private _captionSize As Integer = 20
-    Private _parent As Toolbar.Initalize
+    Private _parent As Toolbar.ToolPanelHost
 
-    Public Sub New(ByVal name As String, ByVal sender As Toolbar.Initalize)
+    Public Sub New(ByVal name As String, ByVal sender As Toolbar.ToolPanelHost)
         MyBase.New()
         Me.Title = name
         _parent = sender

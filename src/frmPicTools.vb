@@ -22,7 +22,7 @@ Friend Class frmPicTools
 #End Region
 
 #Region "Windows Form Designer generated code "
-    Friend WithEvents tlbTools As Toolbar.Initalize
+    Friend WithEvents tlbTools As Toolbar.ToolPanelHost
     Friend WithEvents pnlView As System.Windows.Forms.Panel
     Friend WithEvents picWork As System.Windows.Forms.PictureBox
     Friend WithEvents pnlCrop As TransPanel
@@ -48,7 +48,7 @@ Friend Class frmPicTools
     Private Sub InitializeComponent()
         Dim pnlButtons As New System.Windows.Forms.Panel
         Dim tpCrop, tpResize, tpRotate, tpBalance As ToolPanel
-        Me.tlbTools = New Toolbar.Initalize(System.Windows.Forms.DockStyle.Right, 220)
+        Me.tlbTools = New Toolbar.ToolPanelHost(System.Windows.Forms.DockStyle.Right, 220)
         Me.pnlView = New System.Windows.Forms.Panel
         Me.picWork = New System.Windows.Forms.PictureBox
         Me.pnlCrop = New TransPanel

@@ -3,7 +3,7 @@ Namespace Toolbar
 ''' Hosts ToolPanel sections. At most one is docked Fill; the rest are collapsed to their captions
 ''' and docked Top or Bottom.
 ''' </summary>
-Public Class Initalize
+Public Class ToolPanelHost
     Inherits System.Windows.Forms.Panel
 
     Public Sub New()
