@@ -810,7 +810,7 @@ Public Class clsIndiInfo
         Dim strPart1, strPart2, strPart3 As String
         Dim line, strCompleteLink As String
 
-        SplitEmail(strAddress, strPart1, strPart2, strPart3)
+        modGlobs.SplitEmail(strAddress, strPart1, strPart2, strPart3)
 
         Dim sr As New StreamReader( _
                       strHtmlDir & "\emailgenerator.html")
@@ -843,10 +843,9 @@ Public Class clsIndiInfo
 
         'Find the last dot (dots in domain name) 
         intPosDot = InStrRev(strAddress, ".")
-        If intPosDot <= intPosAt Then intPosDot = Len(strAddress) + 1
 
         'Get part 1
-        strPart1 = Left(strAddress, Math.Max(intPosAt - 1, 0))
+        strPart1 = Left(strAddress, intPosAt - 1)
 
         'Get part 2
         strPart2 = Mid(strAddress, intPosAt + 1, intPosDot - intPosAt - 1)
