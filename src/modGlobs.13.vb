@@ -53,7 +53,7 @@ Partial Module modGlobs
       "LEFT JOIN Notes RepoCitationNote ON Source.RepoNoteRef = RepoCitationNote.NoteRef) " & _
       "LEFT JOIN Notes SourceNote ON Source.NoteRef = SourceNote.NoteRef WHERE Sourcitation.Referer = @Referer"
     cmdSource = New OleDb.OleDbCommand(SourceCommandText, cnnFamily)
-    cmdSource.Parameters.Add("@Referer", CType(MAXPICSIZE, OleDb.OleDbType))
+    cmdSource.Parameters.Add("@Referer", OleDb.OleDbType.VarChar)
 
     fileHTMLTemplate = New System.IO.StreamReader(strHtmlDir & "\perspagetop.html")
     fileExport = New System.IO.StreamWriter(strExportDir & "\PersPage_" & intIndiId & ".html")
