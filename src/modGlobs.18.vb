@@ -110,9 +110,8 @@ Partial Module modGlobs
         strDate = strDate.Replace("MAR", CStr(dicCaptions("MAR")))
         strDate = strDate.Replace("APR", CStr(dicCaptions("APR")))
         strDate = strDate.Replace("MAY", CStr(dicCaptions("MAY")))
-        ' June and July are matched only as full words, while the other months use three letters.
-        strDate = strDate.Replace("JUNE", CStr(dicCaptions("JUN")))
-        strDate = strDate.Replace("JULY", CStr(dicCaptions("JUL")))
+        strDate = strDate.Replace("JUN", CStr(dicCaptions("JUN")))
+        strDate = strDate.Replace("JUL", CStr(dicCaptions("JUL")))
         strDate = strDate.Replace("AUG", CStr(dicCaptions("AUG")))
         strDate = strDate.Replace("SEP", CStr(dicCaptions("SEP")))
         strDate = strDate.Replace("OCT", CStr(dicCaptions("OCT")))

@@ -27,7 +27,7 @@ Public Class WebSiteTests
 1 NAME Mary /Jones/
 1 SEX F
 1 BIRT
-2 DATE 1855
+2 DATE 12 JUN 1855
 2 PLAC Salem
 1 DEAT
 2 DATE 1930
@@ -176,7 +176,7 @@ Public Class WebSiteTests
             Next
         Next
         Dim strAll As String = String.Join(vbLf, dicPages.Values)
-        For Each strSeen As String In {"Descendants of", "John Smith", "Peter Smith", "Tom Smith", "1850", "Boston", "John was a carpenter.", "mailto:john@example.org", "Parish register of Boston", "Marriage records", "Wedding day", "Taken in the garden", "Father: Adopted"}
+        For Each strSeen As String In {"Descendants of", "John Smith", "Peter Smith", "Tom Smith", "1850", "Boston", "John was a carpenter.", "mailto:john@example.org", "Parish register of Boston", "Marriage records", "Wedding day", "Taken in the garden", "Father: Adopted", "12 June 1855"}
             Assert.Contains(strSeen, strAll)
         Next
         Assert.DoesNotContain("Rose", strAll)
