@@ -628,7 +628,8 @@ Partial Module modGlobs
         Next drFam
 
         ' None of the person's families could be shown, for example because every spouse is
-        ' hidden. The person is shown alone, and the branch ends as for a family-less person.
+        ' hidden. The person is shown alone, and the branch ends as for a family-less person; a
+        ' call that started the page goes on to write its table.
         If Not bln1stFamFound Then
             'No family of the person could be shown, so just show the person
             ReDim Preserve layPageLayout(intGensOnpage * 2 - 1, _
@@ -639,17 +640,21 @@ Partial Module modGlobs
             layPageLayout(intCurrCol, intFam1stRow).strAncestorChain = JoinAncestorChain(colAncestors)
 
             intTotalRows = intTotalRows + 2
-            layParentPageLayout = CType(layPageLayout.Clone(), LayoutCells(,))
-            intParentTotalRows = intTotalRows
-            lngParent1stRow = intParentFam1stRow
-            lngParentLastRow = intParentLastRow
+            If bln1stOnPage Then
+                ReDim Preserve layPageLayout(intGensOnpage * 2 - 1, intTotalRows)
+            Else
+                layParentPageLayout = CType(layPageLayout.Clone(), LayoutCells(,))
+                intParentTotalRows = intTotalRows
+                lngParent1stRow = intParentFam1stRow
+                lngParentLastRow = intParentLastRow
 
-            'Clean up (remove ancestral IndiId from collection of IDs
-            ' for ancestors on the path of recursive calls, then exit code with   
-            ' a "return" value of 0 to indicate success and no problem
-            Call colAncestors.Remove(CStr(intIndiId))
-            MakeDescTree = 0
-            Exit Function
+                'Clean up (remove ancestral IndiId from collection of IDs
+                ' for ancestors on the path of recursive calls, then exit code with   
+                ' a "return" value of 0 to indicate success and no problem
+                Call colAncestors.Remove(CStr(intIndiId))
+                MakeDescTree = 0
+                Exit Function
+            End If
         End If
 
         '   Ready to deliver output 

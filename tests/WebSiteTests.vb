@@ -283,6 +283,10 @@ Public Class WebSiteTests
         For Each strTree As String In {"Outline_", "DescTree_", "CTree_"}
             Assert.Contains(dicPages, Function(kvp) kvp.Key.StartsWith(strTree) AndAlso kvp.Value.Contains("Lucy Smith"))
         Next
+        ' With his only wife hidden, John still heads his descendant tree, alone.
+        Sql("INSERT INTO HiddenIndis (PrimInd, SetupId, IndiId, WithOffspring) SELECT '2_2', SetupId, 2, False FROM WebSiteInfo WHERE SetupName = 'Site'")
+        Build()
+        Assert.Contains(ReadSite(strSite), Function(kvp) kvp.Key.StartsWith("DescTree_") AndAlso kvp.Value.Contains("<A NAME=""1_I""></A>"))
     End Sub
 
 End Class
